@@ -1,0 +1,119 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class S07F_BCDoanhSoTheVipChiTiet
+    Inherits sys_InheritsForm.Template_4
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(S07F_BCDoanhSoTheVipChiTiet))
+        Me.btnF8 = New System.Windows.Forms.Button()
+        Me.g = New sg_Controls.sg_Grid()
+        Me.btnF6 = New System.Windows.Forms.Button()
+        Me.lblThongTinTheVip = New System.Windows.Forms.Label()
+        CType(Me.g, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'btnF8
+        '
+        Me.btnF8.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnF8.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnF8.Image = CType(resources.GetObject("btnF8.Image"), System.Drawing.Image)
+        Me.btnF8.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.btnF8.Location = New System.Drawing.Point(549, 532)
+        Me.btnF8.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.btnF8.Name = "btnF8"
+        Me.btnF8.Size = New System.Drawing.Size(64, 25)
+        Me.btnF8.TabIndex = 77
+        Me.btnF8.Tag = "S"
+        Me.btnF8.Text = "Export"
+        Me.btnF8.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.btnF8.UseVisualStyleBackColor = True
+        Me.btnF8.Visible = False
+        '
+        'g
+        '
+        Me.g.aaColNotNull = ""
+        Me.g.AllowEditing = False
+        Me.g.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+                    Or System.Windows.Forms.AnchorStyles.Left) _
+                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.g.BorderStyle = C1.Win.C1FlexGrid.Util.BaseControls.BorderStyleEnum.FixedSingle
+        Me.g.ColumnInfo = resources.GetString("g.ColumnInfo")
+        Me.g.ExtendLastCol = True
+        Me.g.Font = New System.Drawing.Font("Arial", 10.0!)
+        Me.g.Location = New System.Drawing.Point(5, 33)
+        Me.g.Name = "g"
+        Me.g.Rows.DefaultSize = 20
+        Me.g.SelectionMode = C1.Win.C1FlexGrid.SelectionModeEnum.Row
+        Me.g.Size = New System.Drawing.Size(775, 488)
+        Me.g.StyleInfo = resources.GetString("g.StyleInfo")
+        Me.g.TabIndex = 75
+        '
+        'btnF6
+        '
+        Me.btnF6.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnF6.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnF6.Image = CType(resources.GetObject("btnF6.Image"), System.Drawing.Image)
+        Me.btnF6.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.btnF6.Location = New System.Drawing.Point(470, 532)
+        Me.btnF6.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.btnF6.Name = "btnF6"
+        Me.btnF6.Size = New System.Drawing.Size(64, 25)
+        Me.btnF6.TabIndex = 76
+        Me.btnF6.Text = "Tìm"
+        Me.btnF6.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.btnF6.UseVisualStyleBackColor = True
+        '
+        'lblThongTinTheVip
+        '
+        Me.lblThongTinTheVip.AutoSize = True
+        Me.lblThongTinTheVip.Location = New System.Drawing.Point(10, 7)
+        Me.lblThongTinTheVip.Name = "lblThongTinTheVip"
+        Me.lblThongTinTheVip.Size = New System.Drawing.Size(106, 16)
+        Me.lblThongTinTheVip.TabIndex = 78
+        Me.lblThongTinTheVip.Tag = "S,L"
+        Me.lblThongTinTheVip.Text = "Thông tin thẻ Vip"
+        '
+        'S07F_BCDoanhSoTheVipChiTiet
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 16.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(784, 562)
+        Me.Controls.Add(Me.lblThongTinTheVip)
+        Me.Controls.Add(Me.btnF8)
+        Me.Controls.Add(Me.g)
+        Me.Controls.Add(Me.btnF6)
+        Me.Name = "S07F_BCDoanhSoTheVipChiTiet"
+        Me.Text = "S07F_BCDoanhSoTheVipChiTiet"
+        Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
+        Me.Controls.SetChildIndex(Me.btnF1, 0)
+        Me.Controls.SetChildIndex(Me.btnF11, 0)
+        Me.Controls.SetChildIndex(Me.btnESC, 0)
+        Me.Controls.SetChildIndex(Me.btnF6, 0)
+        Me.Controls.SetChildIndex(Me.g, 0)
+        Me.Controls.SetChildIndex(Me.btnF8, 0)
+        Me.Controls.SetChildIndex(Me.lblThongTinTheVip, 0)
+        CType(Me.g, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Public WithEvents btnF8 As System.Windows.Forms.Button
+    Friend WithEvents g As sg_Controls.sg_Grid
+    Public WithEvents btnF6 As System.Windows.Forms.Button
+    Friend WithEvents lblThongTinTheVip As System.Windows.Forms.Label
+End Class
