@@ -125,6 +125,31 @@ Module Md07
         End Try
 
     End Function
+    ''' <summary>
+    ''' Writes the report's rows as the grid shows them (the visible columns under their captions,
+    ''' the total row included) into a new workbook, saved to the file the user picks.
+    ''' </summary>
+    Public Sub ExportExcel(ByVal g As C1FlexGrid)
+        Dim dlg As New SaveFileDialog
+        dlg.Filter = "Excel (*.xlsx)|*.xlsx"
+        If dlg.ShowDialog() <> DialogResult.OK Then Exit Sub
+        strFile = dlg.FileName
+        wBook = oExcel.Workbooks.Add()
+        wSheets = wBook.Worksheets
+        Dim wSheet As Excel.Worksheet = wSheets(1)
+        Dim c As Integer = 0
+        For j As Integer = g.Cols.Fixed To g.Cols.Count - 1
+            If g.Cols(j).Visible Then
+                c += 1
+                ' Row 0 is the header, so the captions land on the sheet's first row.
+                For i As Integer = 0 To g.Rows.Count - 1
+                    wSheet.Cells(i + 1, c) = g(i, j)
+                Next
+            End If
+        Next
+        wBook.SaveAs(strFile)
+        wBook.Close()
+    End Sub
     Public Function CheckFormIsLoad(ByVal frm As Form) As Boolean
 
         Dim isLoad As Boolean = False

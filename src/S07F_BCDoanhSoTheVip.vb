@@ -70,6 +70,11 @@ Public Class S07F_BCDoanhSoTheVip
         CheckFormIsLoad(aaEventFinding)
     End Sub
     Private Sub btnF8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnF8.Click
+        Try
+            ExportExcel(g)
+        Catch ex As Exception
+            MessageBox.Show("Lỗi: " + vbCrLf + ex.Message, "Thong Bao", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
     End Sub
     ''' <summary>
     ''' bFind = 1 marks the form to close and bFind = 0 runs the search. Any other value changes

@@ -125,7 +125,11 @@ Public Class S07F_BCDoanhSoTheVipChiTiet
     End Sub
 
     Private Sub btnF8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnF8.Click
-
+        Try
+            ExportExcel(g)
+        Catch ex As Exception
+            MessageBox.Show("Lỗi: " + vbCrLf + ex.Message, "Thong Bao", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
     End Sub
 
 #End Region

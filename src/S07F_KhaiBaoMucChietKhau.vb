@@ -95,6 +95,7 @@ Public Class S07F_KhaiBaoMucChietKhau
     Private Sub GetData()
         Try
             dtInfo = Md07.GetDataMucChietKhau(o)
+            dtMaLoaiThe = cKM.GetCodeName_LoaiTheVip()
         Catch ex As Exception
             MsgBox("Không lấy được dữ liệu." & vbCrLf & ex.Message, MsgBoxStyle.OkOnly, "Thông Báo")
             ' The error is rethrown so LoadData and the Load handler stop, after the message is

@@ -247,6 +247,7 @@ Public Class S07F_KhuyenMaiHangTangHang
     Private Sub Setupform(ByVal Type As Integer)
         Try
             dtNV = Md07.objDanhMuc.GetCodeName_NhanVien
+            Me.cboMaNVLap.aaDataSource = dtNV
             Me.cboMaHang.aaDataSource = Md07.objDanhMuc.GetCodeName_HangHoa_ThanhPham
             If Type = 0 Then
                 Dim dttmp As New DataTable
@@ -697,7 +698,7 @@ Public Class S07F_KhuyenMaiHangTangHang
         End If
     End Sub
 
-    Private Sub lnkRefesh_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub lnkRefesh_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkRefesh.LinkClicked
         Setupform(1)
     End Sub
 End Class

@@ -173,6 +173,7 @@ Public Class S07F_KhuyenMaiHoaDon
     Private Sub Setupform(ByVal Type As Int32)
         Try
             dtNV = objDanhMuc.GetCodeName_NhanVien
+            cboMaNVLap.aaDataSource = dtNV
             If Type = 0 Then
                 Dim dtThue As New DataTable
                 dtThue = objDanhMuc.GetCodeName_ThueSuat
@@ -582,7 +583,7 @@ Public Class S07F_KhuyenMaiHoaDon
 
 #End Region
 
-    Private Sub lnkRefesh_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub lnkRefesh_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkRefesh.LinkClicked
         Setupform(1)
     End Sub
 

@@ -212,6 +212,7 @@ Public Class S07F_KhuyenMaiMaHang
     Private Sub Setupform(ByVal Type As Int32)
         Try
             dtNV = Md07.objDanhMuc.GetCodeName_NhanVien()
+            cboMaNVLap.aaDataSource = dtNV
             dtHangHoa = GetDataHangHoa("", Md07.lg, 1)
             dtNhomHang = Md07.objDanhMuc.GetCodeName_NhomHang()
             cboNhomHang.aaDataSource = dtNhomHang
@@ -701,7 +702,7 @@ Public Class S07F_KhuyenMaiMaHang
         End If
     End Sub
 
-    Private Sub lnkRefesh_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub lnkRefesh_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkRefesh.LinkClicked
         Setupform(1)
     End Sub
 #End Region
