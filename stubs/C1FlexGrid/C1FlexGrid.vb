@@ -215,6 +215,8 @@ Namespace C1.Win.C1FlexGrid
         Private mSource As Object, cellStyles As New Dictionary(Of String, CellStyle)
         Private editing As Boolean, editRow As Integer, editCol As Integer, origText As String
         Private inKeyEdit As Integer, syncing As Boolean
+        ' StartEditing asked for inside a KeyDownEdit handler: done when the handler returns (see EditorKey).
+        Private deferPending As Boolean, deferRow As Integer, deferCol As Integer, deferKey As Char
         Private mAllowAddNew As Boolean, mExtendLastCol As Boolean
         Private mBorder As Util.BaseControls.BorderStyleEnum, mSelMode As SelectionModeEnum
 
@@ -472,8 +474,14 @@ Namespace C1.Win.C1FlexGrid
         End Property
 
         ''' <summary>Ends any open edit (committing it), makes (row, col) current and, when AllowEditing is on,
-        ''' opens its editor; a printable key replaces the text. Returns False (never throws) when it cannot edit.</summary>
+        ''' opens its editor; a printable key replaces the text. Returns False (never throws) when it cannot edit.
+        ''' Inside a KeyDownEdit handler nothing happens yet: the last (row, col) asked for is remembered and the
+        ''' open editor stays as it is (Editor.Text still the edited cell's) until the handler returns.</summary>
         Public Function StartEditing(ByVal row As Integer, ByVal col As Integer, Optional ByVal key As Char = ChrW(0)) As Boolean
+            If inKeyEdit > 0 Then
+                deferPending = True : deferRow = row : deferCol = col : deferKey = key
+                Return CanEditCell(row, col)
+            End If
             Try
                 FinishEditing()
                 If row < 1 Or row >= Rows.Count Or col < 1 Or col >= Cols.Count Then Return False
@@ -493,6 +501,26 @@ Namespace C1.Win.C1FlexGrid
                 Return False
             End Try
         End Function
+
+        Private Function CanEditCell(ByVal row As Integer, ByVal col As Integer) As Boolean
+            Try
+                If view Is Nothing Or row < 1 Or row >= Rows.Count Or col < 1 Or col >= Cols.Count Then Return False
+                Return AllowEditing AndAlso Cols(col).Visible AndAlso view.Table.Columns(col - 1).DataType IsNot GetType(Boolean)
+            Catch
+                Return False
+            End Try
+        End Function
+
+        ' The StartEditing deferred during KeyDownEdit: column 0 (fixed) is only made current, so that the key's
+        ' MoveAcross then lands on column 1; a data column goes through StartEditing (editor if editable).
+        Private Sub RunDeferredStartEditing(ByVal r As Integer, ByVal c As Integer, ByVal key As Char)
+            If r < 1 Or r >= Rows.Count Or c < 0 Or c >= Cols.Count Then Return
+            If c >= 1 Then StartEditing(r, c, key) : Return
+            Dim changed As Boolean = (r <> mRow Or c <> mCol)
+            mRow = r : mCol = 0
+            SyncCurrent()
+            If changed Then RaiseEvent RowColChange(Me, EventArgs.Empty)
+        End Sub
 
         ''' <summary>Commits the open editor (if any) to its cell, converted to the column's type, and raises AfterEdit.</summary>
         Public Sub FinishEditing()
@@ -537,17 +565,29 @@ Namespace C1.Win.C1FlexGrid
         End Sub
 
         ' A key in the editor: KeyDownEdit first (a handler may open a dialog, set Editor.Text, write cells and
-        ' StartEditing elsewhere); then, unless Handled, Enter/Tab commit the edit that is open now and move.
+        ' ask for StartEditing elsewhere, which waits until the handler returns); then, unless Handled, Enter/Tab
+        ' commit the edit that is open now and move. E.g. StartEditing(r, c - 1) in the handler + Enter
+        ' (MoveAcross) lands on column c.
         Friend Function EditorKey(ByVal keyData As Keys, ByVal onlyRaise As Boolean) As Boolean
             If Not editing Then Return False
             Dim ev As New KeyEditEventArgs(editRow, editCol, keyData)
+            If inKeyEdit = 0 Then deferPending = False
             inKeyEdit += 1
             Try
                 RaiseEvent KeyDownEdit(Me, ev)
             Finally
                 inKeyEdit -= 1
             End Try
-            If ev.Handled Or onlyRaise Then Return ev.Handled
+            ' A StartEditing asked for by the handler: commit the edit still open (the cell it was opened on),
+            ' then go to the cell asked for; the key's own action below then starts from there.
+            Dim moved As Boolean
+            If inKeyEdit = 0 And deferPending Then
+                deferPending = False : moved = True
+                FinishEditing()
+                RunDeferredStartEditing(deferRow, deferCol, deferKey)
+            End If
+            If onlyRaise Then Return ev.Handled Or moved ' a plain key that moved the edit is not typed as well
+            If ev.Handled Then Return True
             Dim back As Boolean = (keyData And Keys.Shift) = Keys.Shift
             Select Case keyData And Keys.KeyCode
                 Case Keys.Escape
