@@ -1,6 +1,6 @@
 ' Stand-in for Template_4 of the host ERP's form library sys_InheritsForm (not available here):
 ' the base form of every screen. It previews keys so the screens' KeyDown handlers see F2..F8,
-' and owns the help (F1), save-grid-layout (F11) and close (ESC) buttons that the designers place.
+' and owns the F1, save-grid-layout (F11) and close (ESC) buttons that the designers place.
 Namespace sys_InheritsForm
     Public Class Template_4
         Inherits Form
@@ -69,12 +69,6 @@ Namespace sys_InheritsForm
 
         Private Sub btnESC_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnESC.Click
             Close()
-        End Sub
-
-        Private Sub btnF1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnF1.Click
-            MessageBox.Show("F2: Sửa    F3: Thêm mới    F4: Lưu    F5: Xoá" & vbCrLf &
-                            "F6: Tìm lại    F8: Xuất Excel    F11: Lưu định dạng lưới" & vbCrLf &
-                            "Thoát: đóng màn hình", Text, MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Sub
     End Class
 End Namespace
