@@ -3,9 +3,8 @@
 ' chosen row's name, over a Code/Name DataTable. Delete or Backspace clears the choice.
 Namespace sg_Controls
     Public Class sg_ComboTwoCol
-        Inherits UserControl
+        Inherits sg_LabeledControl
 
-        Private lbl As New Label()
         Private WithEvents cbo As New ComboBox()
         Private txtName As New TextBox()
         Private mTable As DataTable
@@ -20,10 +19,13 @@ Namespace sg_Controls
             End Function
         End Class
 
+        Protected Overrides ReadOnly Property Input As Control
+            Get
+                Return cbo
+            End Get
+        End Property
+
         Public Sub New()
-            lbl.Dock = DockStyle.Left
-            lbl.TextAlign = ContentAlignment.MiddleLeft
-            lbl.Width = 100
             cbo.Dock = DockStyle.Left
             cbo.Width = 100
             cbo.DropDownStyle = ComboBoxStyle.DropDownList
@@ -138,33 +140,6 @@ Namespace sg_Controls
         ''' <summary>Kept as the designers set it (all False): this stand-in has no add-new button.</summary>
         Public Property aaVisibleAddNew() As Boolean
 
-        Public Property aaLabel() As String
-            Get
-                Return lbl.Text
-            End Get
-            Set(ByVal value As String)
-                lbl.Text = value
-            End Set
-        End Property
-
-        Public Property aaLabelWidth() As Integer
-            Get
-                Return lbl.Width
-            End Get
-            Set(ByVal value As Integer)
-                lbl.Width = Math.Max(0, value)
-            End Set
-        End Property
-
-        Public Property aaForeColorLabel() As Color
-            Get
-                Return lbl.ForeColor
-            End Get
-            Set(ByVal value As Color)
-                lbl.ForeColor = value
-            End Set
-        End Property
-
         ''' <summary>True: a flat single-line border around the name box.</summary>
         Public Property aaBorderLine() As Boolean
             Get
@@ -174,18 +149,6 @@ Namespace sg_Controls
                 txtName.BorderStyle = If(value, BorderStyle.FixedSingle, BorderStyle.Fixed3D)
             End Set
         End Property
-
-        ''' <summary>Enter moves the focus to the next control.</summary>
-        Public Property aaAcceptNextControl() As Boolean
-
-        Public Shadows Function Focus() As Boolean
-            Return cbo.Focus()
-        End Function
-
-        Protected Overrides Sub OnGotFocus(ByVal e As EventArgs)
-            MyBase.OnGotFocus(e)
-            cbo.Focus()
-        End Sub
 
         Private Sub ShowName()
             txtName.Text = aaValueName
@@ -226,10 +189,8 @@ Namespace sg_Controls
                 mPendingCode = ""
                 ShowName()
                 e.Handled = True
-            ElseIf e.KeyCode = Keys.Enter AndAlso e.Modifiers = Keys.None AndAlso aaAcceptNextControl AndAlso Not cbo.DroppedDown Then
-                e.SuppressKeyPress = True
-                Dim f As Form = FindForm()
-                If f IsNot Nothing Then f.SelectNextControl(cbo, True, True, True, True)
+            ElseIf Not cbo.DroppedDown Then
+                EnterMovesNext(e)
             End If
         End Sub
     End Class

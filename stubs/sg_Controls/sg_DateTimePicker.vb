@@ -2,15 +2,17 @@
 ' a caption label (aaLabel, aaLabelWidth wide) followed by a dd/MM/yyyy date picker.
 Namespace sg_Controls
     Public Class sg_DateTimePicker
-        Inherits UserControl
+        Inherits sg_LabeledControl
 
-        Private lbl As New Label()
         Private WithEvents dtp As New DateTimePicker()
 
+        Protected Overrides ReadOnly Property Input As Control
+            Get
+                Return dtp
+            End Get
+        End Property
+
         Public Sub New()
-            lbl.Dock = DockStyle.Left
-            lbl.TextAlign = ContentAlignment.MiddleLeft
-            lbl.Width = 100
             dtp.Dock = DockStyle.Fill
             dtp.Format = DateTimePickerFormat.Custom
             dtp.CustomFormat = "dd/MM/yyyy"
@@ -43,33 +45,6 @@ Namespace sg_Controls
             End Set
         End Property
 
-        Public Property aaLabel() As String
-            Get
-                Return lbl.Text
-            End Get
-            Set(ByVal value As String)
-                lbl.Text = value
-            End Set
-        End Property
-
-        Public Property aaLabelWidth() As Integer
-            Get
-                Return lbl.Width
-            End Get
-            Set(ByVal value As Integer)
-                lbl.Width = Math.Max(0, value)
-            End Set
-        End Property
-
-        Public Property aaForeColorLabel() As Color
-            Get
-                Return lbl.ForeColor
-            End Get
-            Set(ByVal value As Color)
-                lbl.ForeColor = value
-            End Set
-        End Property
-
         ''' <summary>True: a flat single-line border around the control.</summary>
         Public Property aaBorderLine() As Boolean
             Get
@@ -80,34 +55,8 @@ Namespace sg_Controls
             End Set
         End Property
 
-        ''' <summary>Enter moves the focus to the next control.</summary>
-        Public Property aaAcceptNextControl() As Boolean
-
-        ''' <summary>Shows or hides the caption label.</summary>
-        Public Property aaVisibleText() As Boolean
-            Get
-                Return lbl.Visible
-            End Get
-            Set(ByVal value As Boolean)
-                lbl.Visible = value
-            End Set
-        End Property
-
-        Public Shadows Function Focus() As Boolean
-            Return dtp.Focus()
-        End Function
-
-        Protected Overrides Sub OnGotFocus(ByVal e As EventArgs)
-            MyBase.OnGotFocus(e)
-            dtp.Focus()
-        End Sub
-
         Private Sub dtp_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles dtp.KeyDown
-            If e.KeyCode = Keys.Enter AndAlso e.Modifiers = Keys.None AndAlso aaAcceptNextControl Then
-                e.SuppressKeyPress = True
-                Dim f As Form = FindForm()
-                If f IsNot Nothing Then f.SelectNextControl(dtp, True, True, True, True)
-            End If
+            EnterMovesNext(e)
         End Sub
     End Class
 End Namespace

@@ -4,9 +4,8 @@ Imports System.Globalization
 
 Namespace sg_Controls
     Public Class sg_TextBox
-        Inherits UserControl
+        Inherits sg_LabeledControl
 
-        Private lbl As New Label()
         Private WithEvents txt As New TextBox()
         Private mLabelSize As Single = 9
         Private mOnlyNumber As Boolean
@@ -17,10 +16,13 @@ Namespace sg_Controls
         ''' <summary>Raised for every key pressed in the text box, before Enter moves on.</summary>
         Public Event aaKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
 
+        Protected Overrides ReadOnly Property Input As Control
+            Get
+                Return txt
+            End Get
+        End Property
+
         Public Sub New()
-            lbl.Dock = DockStyle.Left
-            lbl.TextAlign = ContentAlignment.MiddleLeft
-            lbl.Width = 100
             txt.Dock = DockStyle.Fill
             Controls.Add(txt)
             Controls.Add(lbl)
@@ -46,24 +48,6 @@ Namespace sg_Controls
                 txt.Text = value
                 mSetting = False
                 If Not txt.Focused Then ShowFormatted()
-            End Set
-        End Property
-
-        Public Property aaLabel() As String
-            Get
-                Return lbl.Text
-            End Get
-            Set(ByVal value As String)
-                lbl.Text = value
-            End Set
-        End Property
-
-        Public Property aaLabelWidth() As Integer
-            Get
-                Return lbl.Width
-            End Get
-            Set(ByVal value As Integer)
-                lbl.Width = Math.Max(0, value)
             End Set
         End Property
 
@@ -98,15 +82,6 @@ Namespace sg_Controls
             End Get
             Set(ByVal value As Color)
                 txt.ForeColor = value
-            End Set
-        End Property
-
-        Public Property aaForeColorLabel() As Color
-            Get
-                Return lbl.ForeColor
-            End Get
-            Set(ByVal value As Color)
-                lbl.ForeColor = value
             End Set
         End Property
 
@@ -187,28 +162,6 @@ Namespace sg_Controls
             End Set
         End Property
 
-        ''' <summary>Enter in a single-line box moves the focus to the next control.</summary>
-        Public Property aaAcceptNextControl() As Boolean
-
-        ''' <summary>Shows or hides the caption label.</summary>
-        Public Property aaVisibleText() As Boolean
-            Get
-                Return lbl.Visible
-            End Get
-            Set(ByVal value As Boolean)
-                lbl.Visible = value
-            End Set
-        End Property
-
-        Public Shadows Function Focus() As Boolean
-            Return txt.Focus()
-        End Function
-
-        Protected Overrides Sub OnGotFocus(ByVal e As EventArgs)
-            MyBase.OnGotFocus(e)
-            txt.Focus()
-        End Sub
-
         Private Sub txt_Enter(ByVal sender As Object, ByVal e As EventArgs) Handles txt.Enter
             If mOnlyNumber AndAlso mFormatThousands Then
                 mSetting = True
@@ -237,12 +190,8 @@ Namespace sg_Controls
             If Not txt.Focused Then
                 ' The handler moved the focus on (e.g. into a grid): the Enter is used up.
                 e.SuppressKeyPress = True
-            ElseIf Not txt.Multiline Then
+            ElseIf Not txt.Multiline AndAlso Not EnterMovesNext(e) Then
                 e.SuppressKeyPress = True
-                If aaAcceptNextControl Then
-                    Dim f As Form = FindForm()
-                    If f IsNot Nothing Then f.SelectNextControl(txt, True, True, True, True)
-                End If
             End If
         End Sub
 
