@@ -161,8 +161,8 @@ Module Md07
             If (frm.Name = arr_f.Item(i).Name) Then
                 isLoad = True
                 For j = 1 To TotalForm
-                    If (frm.Name = myForm(i).Name) Then
-                        myForm(i).Activate()
+                    If (frm.Name = myForm(j).Name) Then
+                        myForm(j).Activate()
                         Exit Function
                     End If
                 Next

@@ -47,6 +47,15 @@ Namespace sys_InheritsForm
             MyBase.OnLoad(e)
         End Sub
 
+        ' A screen whose criteria dialog was cancelled closes itself in Load; under Mono that
+        ' disposes it while Show is still running, and Show then has nothing left to show.
+        Protected Overrides Sub SetVisibleCore(ByVal value As Boolean)
+            Try
+                MyBase.SetVisibleCore(value)
+            Catch ex As ObjectDisposedException When IsDisposed
+            End Try
+        End Sub
+
         Protected Overrides Sub OnKeyDown(ByVal e As KeyEventArgs)
             MyBase.OnKeyDown(e)
             If e.KeyCode = Keys.F11 AndAlso Not e.Handled AndAlso e.Modifiers = Keys.None Then
