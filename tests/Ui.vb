@@ -46,11 +46,10 @@ Public Module Ui
     End Sub
 
     Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs)
-        Seen.RemoveWhere(Function(x) Not x.Visible)
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
             If Not f.Visible OrElse Seen.Contains(f) Then Continue For
             If f.GetType().Name = "MessageBoxForm" Then
-                Seen.Add(f)
+                Remember(f)
                 Messages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
                 Dim answer As String = If(Answers.Count > 0, Answers.Dequeue(), Nothing)
                 Dim buttons = f.Controls.OfType(Of Button)().ToList()
@@ -62,11 +61,22 @@ Public Module Ui
             For Each h In Handlers.ToList()
                 If h(f) Then
                     Handlers.Remove(h)
-                    Seen.Add(f)
+                    Remember(f)
                     Return
                 End If
             Next
         Next
+    End Sub
+
+    ''' <summary>A handled dialog is left alone until it closes; shown again, it is handled anew.</summary>
+    Private Sub Remember(ByVal f As Form)
+        Seen.Add(f)
+        RemoveHandler f.VisibleChanged, AddressOf Forget
+        AddHandler f.VisibleChanged, AddressOf Forget
+    End Sub
+
+    Private Sub Forget(ByVal sender As Object, ByVal e As EventArgs)
+        If Not CType(sender, Form).Visible Then Seen.Remove(CType(sender, Form))
     End Sub
 
     ''' <summary>Lets the form process what is waiting (load, layout, events).</summary>

@@ -31,6 +31,8 @@ Namespace sys_ConData
         Private Shared sConn As MySqlConnection
         Private Shared sTrans As MySqlTransaction
         Private Shared sTransDepth As Integer
+        ' Rows written inside the open transaction, accepted when it commits.
+        Private Shared sWritten As New List(Of DataRow)
 
         Private mCommand As MySqlCommand
 
@@ -136,7 +138,11 @@ Namespace sys_ConData
             If sTransDepth > 0 Then Return
             Try
                 sTrans.Commit()
+                For Each r As DataRow In sWritten
+                    If r.RowState <> DataRowState.Detached Then r.AcceptChanges()
+                Next
             Finally
+                sWritten.Clear()
                 sTrans.Dispose()
                 sTrans = Nothing
                 sTransDepth = 0
@@ -149,6 +155,7 @@ Namespace sys_ConData
             Try
                 sTrans.Rollback()
             Finally
+                sWritten.Clear()
                 sTrans.Dispose()
                 sTrans = Nothing
                 sTransDepth = 0
@@ -158,7 +165,8 @@ Namespace sys_ConData
         ' ---------------------------------------------------------------- writing a DataTable
 
         ' Writes the Added, Modified and Deleted rows of table to the table that the command's
-        ' SELECT names, inside the open transaction if any; each row is accepted once written.
+        ' SELECT names, inside the open transaction if any. A row is accepted when that transaction
+        ' commits (at once when none is open), so after a rollback the rows keep their changes.
         ' Inserts take the row's columns that the db table has, leaving out DBNull so the column
         ' defaults apply. Updates and deletes find the row by the primary key's original values when
         ' the DataTable holds every key column, else by all its original values (LIMIT 1).
@@ -236,7 +244,7 @@ Namespace sys_ConData
                        AndAlso IsDBNull(r(autoCol)) AndAlso Not table.Columns(autoCol).ReadOnly Then
                         r(autoCol) = c.LastInsertedId
                     End If
-                    r.AcceptChanges()
+                    If sTrans Is Nothing Then r.AcceptChanges() Else sWritten.Add(r)
                 End Using
             Next
         End Sub
