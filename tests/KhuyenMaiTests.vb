@@ -52,8 +52,8 @@ Public Class KhuyenMaiTests
     Private Function ListIDs() As String()
         Dim o As New sys_ConData.sys_ConData
         o.Add_NewCommand("S07S_GetListKhuyenMai", sys_ConData.sys_ConData.cmdType.aaProcedure)
-        o.Add_MyParametersCommand("@TuNgay", SqlDbType.NVarChar, "")
-        o.Add_MyParametersCommand("@DenNgay", SqlDbType.NVarChar, "")
+        o.Add_MyParametersCommand("@TuNgay", SqlDbType.NVarChar, "2000-01-01")
+        o.Add_MyParametersCommand("@DenNgay", SqlDbType.NVarChar, "2100-12-31")
         o.Add_MyParametersCommand("@MaKM", SqlDbType.NVarChar, "")
         o.Add_MyParametersCommand("@TenKM", SqlDbType.NVarChar, "")
         o.Add_MyParametersCommand("@CKHoaDon", SqlDbType.Bit, 1)

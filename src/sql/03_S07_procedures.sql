@@ -1,6 +1,6 @@
 -- The S07 module's procedures, for MariaDB. IN parameters are named as the VB code passes them
 -- less the "@"; column references are always qualified with a table alias, since an unqualified
--- name would resolve to the parameter. Dates arrive as text (see S07FN_ToDate).
+-- name would resolve to the parameter. Dates arrive as 'yyyy-MM-dd' text (DateForSQL).
 -- Safe to run again.
 
 DELIMITER //
@@ -49,8 +49,8 @@ CREATE OR REPLACE PROCEDURE S07S_GetListKhuyenMai(IN TuNgay VARCHAR(50), IN DenN
     IN MaKM VARCHAR(50), IN TenKM VARCHAR(255), IN CKHoaDon TINYINT, IN CKHangHoa TINYINT,
     IN CKHangTangHang TINYINT, IN KetThuc TINYINT, IN lang VARCHAR(10))
 BEGIN
-    DECLARE dTu DATE DEFAULT S07FN_ToDate(TuNgay);
-    DECLARE dDen DATE DEFAULT S07FN_ToDate(DenNgay);
+    DECLARE dTu DATE DEFAULT CAST(TuNgay AS DATE);
+    DECLARE dDen DATE DEFAULT CAST(DenNgay AS DATE);
     SELECT k.ID1, k.ID2, k.TenKM_V AS TenKM, k.NgayBatDau, k.NgayKetThuc, k.LoaiKMai,
            k.KetThuc, k.GhiChu, k.MaNVLap
     FROM S07T_KhuyenMai k
@@ -69,7 +69,7 @@ END //
 -- The promotions running on a date: not voided, not ended, period holding the date.
 CREATE OR REPLACE PROCEDURE S07F_LayChuongTrinhKM(IN Ngay VARCHAR(50), IN lang VARCHAR(10))
 BEGIN
-    DECLARE d DATE DEFAULT S07FN_ToDate(Ngay);
+    DECLARE d DATE DEFAULT CAST(Ngay AS DATE);
     SELECT k.ID1, k.ID2, k.TenKM_V, k.NgayBatDau, k.NgayKetThuc, k.LoaiKMai, k.GhiChu, k.MaNVLap
     FROM S07T_KhuyenMai k
     WHERE IFNULL(k.Huy, 0) = 0
@@ -118,8 +118,8 @@ CREATE OR REPLACE PROCEDURE S07S_GetList_TheVip_InfoItem(IN TuNgay VARCHAR(50), 
     IN LoaiThe VARCHAR(50), IN TenKH VARCHAR(255), IN DienThoai VARCHAR(50), IN SuDung TINYINT,
     IN Type INT)
 BEGIN
-    DECLARE dTu DATE DEFAULT S07FN_ToDate(TuNgay);
-    DECLARE dDen DATE DEFAULT S07FN_ToDate(DenNgay);
+    DECLARE dTu DATE DEFAULT CAST(TuNgay AS DATE);
+    DECLARE dDen DATE DEFAULT CAST(DenNgay AS DATE);
     IF IFNULL(Type, 0) = 0 THEN
         SELECT v.MaThe, v.TenThe_V, v.TenKH, v.DienThoai, v.DiaChi, v.NgayPhatHanh, v.NgayHetHan,
                v.LoaiThe, l.TenLoaiThe, v.SoDiemMacDinh, v.DiemTichLuy, v.TongDiem,
