@@ -88,22 +88,9 @@ Namespace sys_Utility
             Return -1
         End Function
 
-        ' A column still at the default width (-1) is measured as shown: the column's WidthDisplay,
-        ' else the grid's default column size (both taken late-bound, as the grid provides them).
+        ' A column still at the default width (-1) is saved with the width it is shown at.
         Private Function ShownWidth(ByVal grid As C1FlexGrid, ByVal i As Integer) As Integer
-            Dim w As Integer = grid.Cols(i).Width
-            If w >= 0 Then Return w
-            Dim col As Object = grid.Cols(i)
-            Try
-                Return CInt(col.WidthDisplay)
-            Catch ex As MissingMemberException
-            End Try
-            Dim cols As Object = grid.Cols
-            Try
-                Return CInt(cols.DefaultSize)
-            Catch ex As MissingMemberException
-            End Try
-            Return w
+            Return If(grid.Cols(i).Width >= 0, grid.Cols(i).Width, grid.Cols(i).WidthDisplay)
         End Function
 
         ' ---------------------------------------------------------------- record <-> controls
