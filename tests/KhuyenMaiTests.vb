@@ -12,24 +12,11 @@ Public Class KhuyenMaiTests
         Return New sg_Sercurity.sg_Sercurity
     End Function
 
-    ' Types text into a cell through the grid's editor and presses Enter in it, as a user would.
-    Private Sub TypeCell(ByVal g As C1.Win.C1FlexGrid.C1FlexGrid, ByVal row As Integer, ByVal col As String, ByVal text As String)
-        Assert.True(g.StartEditing(row, g.Cols(col).Index))
-        g.Editor.Text = text
-        g.Editor.PreProcessMessage(Message.Create(g.Editor.Handle, &H100, New IntPtr(CInt(Keys.Enter)), IntPtr.Zero))
-        Ui.Pump()
-    End Sub
-
     ' Types a row's cells in order (name, text, name, text, ...).
     Private Sub TypeRow(ByVal g As C1.Win.C1FlexGrid.C1FlexGrid, ByVal row As Integer, ByVal ParamArray cells As String())
         For i As Integer = 0 To cells.Length - 1 Step 2
             TypeCell(g, row, cells(i), cells(i + 1))
         Next
-    End Sub
-
-    ' Clicks a button once the timer that handed over the dialog has returned, so a message box it raises is answered too.
-    Private Sub Later(ByVal b As Button)
-        b.BeginInvoke(New MethodInvoker(AddressOf b.PerformClick))
     End Sub
 
     Private Function Txt(ByVal v As Object) As String

@@ -6,21 +6,6 @@ Public Class MucChietKhauTests
         Return Ui.Show(New S07F_KhaiBaoMucChietKhau(New sys_ConData.sys_ConData, New sg_Sercurity.sg_Sercurity, "v", "admin"))
     End Function
 
-    ' Types text into a cell through the grid's editor and presses Enter in it, as a user would.
-    Private Sub TypeCell(ByVal g As C1.Win.C1FlexGrid.C1FlexGrid, ByVal row As Integer, ByVal col As String, ByVal text As String)
-        Assert.True(g.StartEditing(row, g.Cols(col).Index))
-        g.Editor.Text = text
-        g.Editor.PreProcessMessage(Message.Create(g.Editor.Handle, &H100, New IntPtr(CInt(Keys.Enter)), IntPtr.Zero))
-        ' Long enough for the dialog timer to tick: the form reuses one search dialog, and the harness hands
-        ' it over again only after a tick has seen it closed.
-        Ui.Pump(20)
-    End Sub
-
-    ' Clicks a button once the timer that handed over the dialog has returned, so a message box it raises is answered too.
-    Private Sub Later(ByVal b As Button)
-        b.BeginInvoke(New MethodInvoker(AddressOf b.PerformClick))
-    End Sub
-
     Private Function Txt(ByVal v As Object) As String
         If v Is Nothing OrElse IsDBNull(v) Then Return ""
         If TypeOf v Is Decimal Then Return CDec(v).ToString("0.##", CultureInfo.InvariantCulture)

@@ -95,6 +95,19 @@ Public Module Ui
         End While
     End Sub
 
+    ''' <summary>Types text into a grid cell through its editor and presses Enter in it, as a user would.</summary>
+    Public Sub TypeCell(ByVal g As C1.Win.C1FlexGrid.C1FlexGrid, ByVal row As Integer, ByVal col As String, ByVal text As String)
+        Assert.True(g.StartEditing(row, g.Cols(col).Index))
+        g.Editor.Text = text
+        g.Editor.PreProcessMessage(Message.Create(g.Editor.Handle, &H100, New IntPtr(CInt(Keys.Enter)), IntPtr.Zero))
+        Pump()
+    End Sub
+
+    ''' <summary>Clicks a button once the timer that handed over its dialog has returned, so a message box it raises is answered too.</summary>
+    Public Sub Later(ByVal b As Button)
+        b.BeginInvoke(New MethodInvoker(AddressOf b.PerformClick))
+    End Sub
+
     ''' <summary>A key pressed on the form, as the keyboard would (the form previews keys).</summary>
     Public Sub Press(ByVal c As Control, ByVal key As Keys)
         GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {New KeyEventArgs(key)})
