@@ -117,14 +117,9 @@ Public Class KhuyenMaiTests
                    f.txtTenKM_V.aaText = "Giảm nước ngọt"
 
                    ' Enter in MaHang opens the item search with the typed text; a pick fills code, name and unit.
-                   Dim found As String = Nothing
-                   Ui.OnDialog(Of sys_Utility.FormSearch)(Sub(d)
-                                                              found = d.txtFind.Text & "|" & d.dgvList.Rows.Count
-                                                              d.dgvList.CurrentCell = d.dgvList.Rows(0).Cells(0)
-                                                              Later(d.btnChon)
-                                                          End Sub)
+                   Dim found = PickFirstInSearch()
                    TypeCell(f.g, 1, "MaHang", "coca")
-                   Assert.Equal("coca|1", found)
+                   Assert.Equal("coca|1", found())
                    Assert.Equal("COCA|Coca Cola|lon", Txt(f.g(1, "MaHang")) & "|" & Txt(f.g(1, "TenHang")) & "|" & Txt(f.g(1, "DVT")))
 
                    ' Quick pick: no group gives its message; a group adds its goods not yet listed with the %CK and amount typed.

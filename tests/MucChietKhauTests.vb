@@ -21,14 +21,9 @@ Public Class MucChietKhauTests
                    Assert.Equal(3, f.g.Rows.Count)
 
                    ' A pick from the search, prefilled with the typed text, fills code and name.
-                   Dim found As String = Nothing
-                   Ui.OnDialog(Of sys_Utility.FormSearch)(Sub(d)
-                                                              found = d.txtFind.Text & "|" & d.dgvList.Rows.Count
-                                                              d.dgvList.CurrentCell = d.dgvList.Rows(0).Cells(0)
-                                                              Later(d.btnChon)
-                                                          End Sub)
+                   Dim found = PickFirstInSearch()
                    TypeCell(f.g, 2, "MaLoaiThe", "SIL")
-                   Assert.Equal("SIL|1", found)
+                   Assert.Equal("SIL|1", found())
                    Assert.Equal("SILVER|Bạc", Txt(f.g(2, "MaLoaiThe")) & "|" & Txt(f.g(2, "TenLoaiThe")))
 
                    ' A type already listed is refused and its code cleared.

@@ -79,6 +79,18 @@ Public Module Ui
         If Not CType(sender, Form).Visible Then Seen.Remove(CType(sender, Form))
     End Sub
 
+    ''' <summary>The next search dialog picks its first listed row; the function gives what the dialog
+    ''' opened with ("typed text|rows listed") once it has.</summary>
+    Public Function PickFirstInSearch() As Func(Of String)
+        Dim found As String = Nothing
+        OnDialog(Of sys_Utility.FormSearch)(Sub(d)
+                                                found = d.txtFind.Text & "|" & d.dgvList.Rows.Count
+                                                d.dgvList.CurrentCell = d.dgvList.Rows(0).Cells(0)
+                                                Later(d.btnChon)
+                                            End Sub)
+        Return Function() found
+    End Function
+
     ''' <summary>Lets the form process what is waiting (load, layout, events).</summary>
     Public Sub Pump(Optional ByVal times As Integer = 5)
         For i As Integer = 1 To times

@@ -142,11 +142,15 @@ Namespace sys_ConData
                     If r.RowState <> DataRowState.Detached Then r.AcceptChanges()
                 Next
             Finally
-                sWritten.Clear()
-                sTrans.Dispose()
-                sTrans = Nothing
-                sTransDepth = 0
+                EndTransaction()
             End Try
+        End Sub
+
+        Private Shared Sub EndTransaction()
+            sWritten.Clear()
+            sTrans.Dispose()
+            sTrans = Nothing
+            sTransDepth = 0
         End Sub
 
         ' With no transaction open this does nothing.
@@ -155,10 +159,7 @@ Namespace sys_ConData
             Try
                 sTrans.Rollback()
             Finally
-                sWritten.Clear()
-                sTrans.Dispose()
-                sTrans = Nothing
-                sTransDepth = 0
+                EndTransaction()
             End Try
         End Sub
 
