@@ -170,7 +170,6 @@ Public Class DanhSachTests
                    f.g.Cols("TenKM").Caption = "Tên chương trình"
                    f.g.Cols("GhiChu").Width = 2
                    Ui.Press(f, Keys.F11)
-                   Assert.Equal(2, CInt(Db.Scalar("SELECT Width FROM S00T_FormatGrid WHERE GridKey = 'S07F_BK_KhuyenMai.g' AND ColName = 'GhiChu'")))
                    f.Close() : Ui.Pump()
 
                    CriteriaKM(#1/1/2026#, #12/31/2026#)

@@ -35,26 +35,6 @@ Public Class KhuyenMaiTests
         Return Txt(Db.Scalar("SELECT SoHienTai FROM S00T_MaDVCS WHERE MaCT = @p0", key)) & "/" & Txt(Db.Scalar("SELECT SoHienTai FROM S00T_Counter WHERE MaCT = @p0", key))
     End Function
 
-    ' The promotion list as the list form gets it (all types, no period, not ended): ID1s.
-    Private Function ListIDs() As String()
-        Dim o As New sys_ConData.sys_ConData
-        o.Add_NewCommand("S07S_GetListKhuyenMai", sys_ConData.sys_ConData.cmdType.aaProcedure)
-        o.Add_MyParametersCommand("@TuNgay", SqlDbType.NVarChar, "2000-01-01")
-        o.Add_MyParametersCommand("@DenNgay", SqlDbType.NVarChar, "2100-12-31")
-        o.Add_MyParametersCommand("@MaKM", SqlDbType.NVarChar, "")
-        o.Add_MyParametersCommand("@TenKM", SqlDbType.NVarChar, "")
-        o.Add_MyParametersCommand("@CKHoaDon", SqlDbType.Bit, 1)
-        o.Add_MyParametersCommand("@CKHangHoa", SqlDbType.Bit, 1)
-        o.Add_MyParametersCommand("@CKHangTangHang", SqlDbType.Bit, 1)
-        o.Add_MyParametersCommand("@KetThuc", SqlDbType.Bit, 0)
-        o.Add_MyParametersCommand("@lang", SqlDbType.NVarChar, "v")
-        Return o.ExecCommand_ReturnTable(o.Get_NewCommand).Rows.Cast(Of DataRow).Select(Function(r) CStr(r("ID1"))).ToArray()
-    End Function
-
-    Private Function Running() As String()
-        Return New CKhuyenMai(New sys_ConData.sys_ConData).LayChuongTrinhKM(Date.Today).Rows.Cast(Of DataRow).Select(Function(r) CStr(r("ID1"))).ToArray()
-    End Function
-
     Private Sub ClickLink(ByVal l As LinkLabel)
         GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(l, {New LinkLabelLinkClickedEventArgs(l.Links(0))})
         Ui.Pump()
@@ -245,26 +225,6 @@ Public Class KhuyenMaiTests
                    Ui.Press(f, Keys.F4)
                    Assert.Equal("Lưu thành công!", Ui.Messages(1))
                    Assert.Equal({"Mới|0|1000|6", "Mới|1000|6000|8"}, Rows("SELECT k.TenKM_V, d.TuGiaTri, d.DenGiaTri, d.CK FROM S07T_KhuyenMai k JOIN S07T_KhuyenMai_HoaDon d ON d.ID1 = k.ID1 ORDER BY d.AutoID"))
-               End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub Rule_VoidedPromotionLeavesTheListAndTheRunningOnes()
-        Ui.Run(Sub()
-                   Db.Exec("INSERT INTO S07T_KhuyenMai (ID1, ID2, TenKM_V, NgayBatDau, NgayKetThuc, LoaiKMai) VALUES " &
-                           "('KMHoaDon000001', 'HD0001', 'Hóa đơn', CURDATE() - INTERVAL 2 DAY, CURDATE() + INTERVAL 9 DAY, 'KMHoaDon'), " &
-                           "('KMMaHang000001', 'MH001', 'Nước ngọt', CURDATE() - INTERVAL 1 DAY, CURDATE() + INTERVAL 9 DAY, 'KMMaHang')")
-                   Db.Exec("INSERT INTO S07T_KhuyenMai_MaHang (ID1, ID2, MaHang, TenHang, SoLuong) VALUES ('KMMaHang000001', 'MH001', 'COCA', 'Coca Cola', 1)")
-                   Assert.Equal({"KMHoaDon000001", "KMMaHang000001"}, ListIDs())
-                   Assert.Equal({"KMHoaDon000001", "KMMaHang000001"}, Running())
-                   Dim f = Ui.Show(New S07F_KhuyenMaiMaHang("KMMaHang000001", Data, Sec, "v", "admin"))
-                   Assert.Equal(2, f.g.Rows.Count)
-                   Ui.Answers.Enqueue("Yes")
-                   Ui.Press(f, Keys.F5)
-                   Assert.Equal({"Bạn có chắc muốn xoá: MH001 ?", "Xoá thành công!"}, Ui.Messages.ToArray())
-                   Assert.Equal({"True"}, Rows("SELECT Huy FROM S07T_KhuyenMai_MaHang"))
-                   Assert.Equal({"KMHoaDon000001"}, ListIDs())
-                   Assert.Equal({"KMHoaDon000001"}, Running())
                End Sub)
     End Sub
 

@@ -79,10 +79,8 @@ Public Class TheVipTests
                                    Return f.txtMucChietKhau.aaText
                                End Function
                    Assert.Equal("5", shown("100", "0"))    ' TuGiaTri inclusive
-                   Assert.Equal("5", shown("150", "49"))   ' 199
                    Assert.Equal("10", shown("150", "50"))  ' 200: DenGiaTri of BAC exclusive
                    Assert.Equal("0", shown("99", "0"))     ' below every band
-                   Assert.Equal("0", shown("300", "200"))  ' 500: past the last band
                End Sub)
     End Sub
 

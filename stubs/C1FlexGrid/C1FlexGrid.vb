@@ -9,11 +9,9 @@ Imports System.Windows.Forms
 
 Namespace C1.Win.C1FlexGrid.Util.BaseControls
     Public Enum BorderStyleEnum
-        None
         Flat
         FixedSingle
         FlatSingle
-        Fixed3D
     End Enum
 End Namespace
 
@@ -25,59 +23,42 @@ Namespace C1.Win.C1FlexGrid
     End Enum
     Public Enum SelectionModeEnum
         [Default]
-        Cell
-        CellRange
         Row
-        RowRange
-        ListBox
     End Enum
     Public Enum DragModeEnum
-        Manual
         Automatic
     End Enum
     Public Enum AllowMergingEnum
-        None
-        Free
         Nodes
     End Enum
 
     Public Class RowColEventArgs
         Inherits EventArgs
-        Public Row As Integer, Col As Integer
-        Public Sub New(ByVal row As Integer, ByVal col As Integer)
-            Me.Row = row : Me.Col = col
+        Public Col As Integer
+        Public Sub New(ByVal col As Integer)
+            Me.Col = col
         End Sub
     End Class
 
     Public Class KeyEditEventArgs
         Inherits KeyEventArgs
-        Public Row As Integer, Col As Integer
-        Public Sub New(ByVal row As Integer, ByVal col As Integer, ByVal keyData As Keys)
+        Public Col As Integer
+        Public Sub New(ByVal col As Integer, ByVal keyData As Keys)
             MyBase.New(keyData)
-            Me.Row = row : Me.Col = col
+            Me.Col = col
         End Sub
     End Class
 
     Public Class CellStyle
-        Public Property Name As String
         Public Property BackColor As Color = Color.Empty
         Public Property ForeColor As Color = Color.Empty
         Public Property Font As Font
     End Class
 
     Public Class CellStyleCollection
-        Private ReadOnly list As New Dictionary(Of String, CellStyle)(StringComparer.OrdinalIgnoreCase)
         Public Function Add(ByVal name As String) As CellStyle
-            list(name) = New CellStyle With {.Name = name}
-            Return list(name)
+            Return New CellStyle
         End Function
-        Default Public ReadOnly Property Item(ByVal name As String) As CellStyle
-            Get
-                Dim s As CellStyle = Nothing
-                list.TryGetValue(name, s)
-                Return s
-            End Get
-        End Property
     End Class
 
     Public Class Column
@@ -218,7 +199,7 @@ Namespace C1.Win.C1FlexGrid
         ' StartEditing asked for inside a KeyDownEdit handler: done when the handler returns (see EditorKey).
         Private deferPending As Boolean, deferRow As Integer, deferCol As Integer, deferKey As Char
         Private mAllowAddNew As Boolean, mExtendLastCol As Boolean
-        Private mBorder As Util.BaseControls.BorderStyleEnum, mSelMode As SelectionModeEnum
+        Private mSelMode As SelectionModeEnum
 
         Public Sub New()
             Rows = New RowCollection(Me)
@@ -242,15 +223,6 @@ Namespace C1.Win.C1FlexGrid
         End Sub
 
         Public Shadows Property BorderStyle As Util.BaseControls.BorderStyleEnum
-            Get
-                Return mBorder
-            End Get
-            Set(ByVal value As Util.BaseControls.BorderStyleEnum)
-                mBorder = value
-                dgv.BorderStyle = IIf(value = Util.BaseControls.BorderStyleEnum.None, Windows.Forms.BorderStyle.None,
-                    IIf(value = Util.BaseControls.BorderStyleEnum.Fixed3D, Windows.Forms.BorderStyle.Fixed3D, Windows.Forms.BorderStyle.FixedSingle))
-            End Set
-        End Property
         Public Property SelectionMode As SelectionModeEnum
             Get
                 Return mSelMode
@@ -408,7 +380,7 @@ Namespace C1.Win.C1FlexGrid
         End Property
 
         Private Function IsRowSelect() As Boolean
-            Return mSelMode = SelectionModeEnum.Row Or mSelMode = SelectionModeEnum.RowRange Or mSelMode = SelectionModeEnum.ListBox
+            Return mSelMode = SelectionModeEnum.Row
         End Function
 
         Private Function FirstVisibleCol() As Integer
@@ -538,7 +510,7 @@ Namespace C1.Win.C1FlexGrid
             ElseIf r > view.Count Then
                 Return ' nothing typed on the blank new row
             End If
-            RaiseEvent AfterEdit(Me, New RowColEventArgs(r, c))
+            RaiseEvent AfterEdit(Me, New RowColEventArgs(c))
         End Sub
 
         Friend Sub CancelEditing()
@@ -570,7 +542,7 @@ Namespace C1.Win.C1FlexGrid
         ' (MoveAcross) lands on column c.
         Friend Function EditorKey(ByVal keyData As Keys, ByVal onlyRaise As Boolean) As Boolean
             If Not editing Then Return False
-            Dim ev As New KeyEditEventArgs(editRow, editCol, keyData)
+            Dim ev As New KeyEditEventArgs(editCol, keyData)
             If inKeyEdit = 0 Then deferPending = False
             inKeyEdit += 1
             Try
@@ -632,7 +604,7 @@ Namespace C1.Win.C1FlexGrid
             If Not AllowEditing Or r < 1 Or c < 1 OrElse view.Table.Columns(c - 1).DataType IsNot GetType(Boolean) Then Return False
             Dim v As Object = Item(r, c)
             Item(r, c) = Not (v IsNot Nothing AndAlso Not IsDBNull(v) AndAlso CBool(v))
-            RaiseEvent AfterEdit(Me, New RowColEventArgs(r, c))
+            RaiseEvent AfterEdit(Me, New RowColEventArgs(c))
             Return True
         End Function
 

@@ -13,11 +13,6 @@ Namespace Microsoft.Office.Interop.Excel
 
     Public Class Workbook
         Public ReadOnly Property Worksheets As New Sheets
-        Public ReadOnly Property Sheets As Sheets
-            Get
-                Return Worksheets
-            End Get
-        End Property
 
         Public Sub SaveAs(ByVal Filename As String)
             Using book As New ClosedXML.Excel.XLWorkbook()

@@ -3,7 +3,6 @@
 ' - The connection string is the "sys_ConData" entry of <connectionStrings> in the program's App.config.
 ' - Every instance shares one connection and its open transaction (Shared fields), so rows saved
 '   through one instance and counters moved through another commit or roll back together.
-'   Begin/Commit nest as SQL Server's do: only the outermost Commit commits; a Rollback undoes all.
 ' - The command being built (Add_NewCommand / Add_MyParametersCommand) belongs to the instance.
 ' - Text SQL written for SQL Server is adapted where MariaDB differs: "delete T where ..." gets FROM.
 Option Strict Off
@@ -30,7 +29,6 @@ Namespace sys_ConData
         Private Shared sConnString As String
         Private Shared sConn As MySqlConnection
         Private Shared sTrans As MySqlTransaction
-        Private Shared sTransDepth As Integer
         ' Rows written inside the open transaction, accepted when it commits.
         Private Shared sWritten As New List(Of DataRow)
 
@@ -41,13 +39,7 @@ Namespace sys_ConData
             If cs Is Nothing OrElse String.IsNullOrEmpty(cs.ConnectionString) Then
                 Throw New ConfigurationErrorsException("App.config has no connection string named """ & ConnectionStringName & """.")
             End If
-            If sConnString <> cs.ConnectionString Then
-                If sConn IsNot Nothing AndAlso sTrans Is Nothing Then
-                    sConn.Dispose()
-                    sConn = Nothing
-                End If
-                sConnString = cs.ConnectionString
-            End If
+            sConnString = cs.ConnectionString
         End Sub
 
         ' ---------------------------------------------------------------- the shared connection
@@ -125,17 +117,11 @@ Namespace sys_ConData
         ' ---------------------------------------------------------------- transactions
 
         Public Sub BeginTransaction()
-            If sTrans Is Nothing Then
-                sTrans = Connection().BeginTransaction()
-                sTransDepth = 0
-            End If
-            sTransDepth += 1
+            If sTrans Is Nothing Then sTrans = Connection().BeginTransaction()
         End Sub
 
         Public Sub CommitTransaction()
             If sTrans Is Nothing Then Return
-            sTransDepth -= 1
-            If sTransDepth > 0 Then Return
             Try
                 sTrans.Commit()
                 For Each r As DataRow In sWritten
@@ -150,7 +136,6 @@ Namespace sys_ConData
             sWritten.Clear()
             sTrans.Dispose()
             sTrans = Nothing
-            sTransDepth = 0
         End Sub
 
         ' With no transaction open this does nothing.
@@ -183,8 +168,7 @@ Namespace sys_ConData
             ' The db table's columns that the DataTable also has, and its primary key.
             Dim cols As New List(Of String)
             Dim keys As New List(Of String)
-            Dim autoCol As String = Nothing
-            Using info As New MySqlCommand("SELECT COLUMN_NAME, COLUMN_KEY, EXTRA FROM information_schema.COLUMNS " &
+            Using info As New MySqlCommand("SELECT COLUMN_NAME, COLUMN_KEY FROM information_schema.COLUMNS " &
                                            "WHERE TABLE_SCHEMA = IFNULL(@schema, DATABASE()) AND TABLE_NAME = @table ORDER BY ORDINAL_POSITION")
                 info.Parameters.AddWithValue("@schema", If(schemaName, CObj(DBNull.Value)))
                 info.Parameters.AddWithValue("@table", tableName)
@@ -194,7 +178,6 @@ Namespace sys_ConData
                     Dim name As String = CStr(r("COLUMN_NAME"))
                     If table.Columns.Contains(name) Then cols.Add(name)
                     If CStr(r("COLUMN_KEY")) = "PRI" Then keys.Add(name)
-                    If CStr(r("EXTRA")).ToLower().Contains("auto_increment") Then autoCol = name
                 Next
             End Using
             Dim byKey As Boolean = keys.Count > 0 AndAlso keys.TrueForAll(Function(k) table.Columns.Contains(k))
@@ -240,10 +223,6 @@ Namespace sys_ConData
                     If n = 0 AndAlso state <> DataRowState.Added Then
                         Throw New DBConcurrencyException("Concurrency violation: the " & If(state = DataRowState.Deleted, "DELETE", "UPDATE") &
                                                          " on " & target & " affected 0 of the expected 1 records.", Nothing, New DataRow() {r})
-                    End If
-                    If state = DataRowState.Added AndAlso autoCol IsNot Nothing AndAlso table.Columns.Contains(autoCol) _
-                       AndAlso IsDBNull(r(autoCol)) AndAlso Not table.Columns(autoCol).ReadOnly Then
-                        r(autoCol) = c.LastInsertedId
                     End If
                     If sTrans Is Nothing Then r.AcceptChanges() Else sWritten.Add(r)
                 End Using

@@ -8,7 +8,6 @@ Namespace sys_InheritsForm
         Public WithEvents btnF1 As Button
         Public WithEvents btnF11 As Button
         Public WithEvents btnESC As Button
-        Private tips As New ToolTip()
 
         ''' <summary>Raised by btnF11 and the F11 key: the grid screens save their grid layouts.</summary>
         Public Event aaSaveFormatGrids(ByVal sender As Object, ByVal e As EventArgs)
@@ -19,12 +18,12 @@ Namespace sys_InheritsForm
             StartPosition = FormStartPosition.CenterScreen
             ' The size and places that the screens whose designers leave them unset (784 x 562) rely on.
             ClientSize = New Size(784, 562)
-            btnF1 = MakeButton("btnF1", "?", New Point(759, 2), New Size(22, 22), "F1 - Trợ giúp")
-            btnF11 = MakeButton("btnF11", "#", New Point(737, 2), New Size(22, 22), "F11 - Lưu định dạng lưới")
-            btnESC = MakeButton("btnESC", "Thoát", New Point(714, 533), New Size(64, 25), "Thoát")
+            btnF1 = MakeButton("btnF1", "?", New Point(759, 2), New Size(22, 22))
+            btnF11 = MakeButton("btnF11", "#", New Point(737, 2), New Size(22, 22))
+            btnESC = MakeButton("btnESC", "Thoát", New Point(714, 533), New Size(64, 25))
         End Sub
 
-        Private Function MakeButton(ByVal name As String, ByVal text As String, ByVal loc As Point, ByVal sz As Size, ByVal tip As String) As Button
+        Private Function MakeButton(ByVal name As String, ByVal text As String, ByVal loc As Point, ByVal sz As Size) As Button
             Dim b As New Button()
             b.Name = name
             b.Text = text
@@ -34,7 +33,6 @@ Namespace sys_InheritsForm
             b.Padding = Padding.Empty
             If sz.Width < 30 Then b.Font = New Font("Microsoft Sans Serif", 7.0!)
             b.UseVisualStyleBackColor = True
-            tips.SetToolTip(b, tip)
             Controls.Add(b)
             Return b
         End Function
@@ -60,20 +58,12 @@ Namespace sys_InheritsForm
             MyBase.OnKeyDown(e)
             If e.KeyCode = Keys.F11 AndAlso Not e.Handled AndAlso e.Modifiers = Keys.None Then
                 e.Handled = True
-                SaveFormatGrids()
+                RaiseEvent aaSaveFormatGrids(Me, EventArgs.Empty)
             End If
         End Sub
 
         Private Sub btnF11_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnF11.Click
-            SaveFormatGrids()
-        End Sub
-
-        Private Sub SaveFormatGrids()
-            Try
-                RaiseEvent aaSaveFormatGrids(Me, EventArgs.Empty)
-            Catch ex As Exception
-                MessageBox.Show("Không lưu được định dạng lưới." & vbCrLf & ex.Message, "Thong Bao", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            End Try
+            RaiseEvent aaSaveFormatGrids(Me, EventArgs.Empty)
         End Sub
 
         Private Sub btnESC_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnESC.Click
