@@ -140,6 +140,11 @@ Public Class BaoCaoTests
                        d.btnF8.PerformClick()
                        Assert.True(File.Exists(file2), "Export wrote no workbook")
                        Assert.Equal({"MaPhieu|TienHang|TongTien", "P3|50|55", "TỔNG CỘNG:|50|55"}, Sheet(file2, 1, 3, 7))
+                       Using book As New XLWorkbook(file2)
+                           Dim ngay = book.Worksheet(1).Cell(2, 2)
+                           Assert.Equal("dd/mm/yyyy", ngay.Style.NumberFormat.Format) ' NgayPhieu shows as a date
+                           Assert.Equal(#5/3/2026#, ngay.GetDateTime())
+                       End Using
                    Finally
                        File.Delete(file1) : File.Delete(file2)
                    End Try

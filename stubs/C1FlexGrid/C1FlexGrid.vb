@@ -621,10 +621,16 @@ Namespace C1.Win.C1FlexGrid
             End If
         End Sub
 
-        ''' <summary>Gives one cell the style's BackColor/ForeColor/Font (kept by row/column number).</summary>
+        ''' <summary>Gives one cell the style's BackColor/ForeColor/Font (kept by row/column number). Mono draws
+        ''' no text whose line is taller than the row less 2 pixels (accented capitals in bold are): the row grows to it.</summary>
         Public Sub SetCellStyle(ByVal row As Integer, ByVal col As Integer, ByVal style As CellStyle)
             cellStyles(row & "," & col) = style
-            If row >= 1 And col >= 1 Then dgv.InvalidateCell(col - 1, row - 1)
+            If row < 1 Or col < 1 Or row > dgv.RowCount Then Return
+            If style.Font IsNot Nothing Then
+                Dim h As Integer = TextRenderer.MeasureText(Convert.ToString(Item(row, col)), style.Font).Height + 2
+                If dgv.Rows(row - 1).Height < h Then dgv.Rows(row - 1).Height = h
+            End If
+            dgv.InvalidateCell(col - 1, row - 1)
         End Sub
 
         Private Sub Dgv_CellFormatting(ByVal sender As Object, ByVal e As DataGridViewCellFormattingEventArgs) Handles dgv.CellFormatting

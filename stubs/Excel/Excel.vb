@@ -21,7 +21,10 @@ Namespace Microsoft.Office.Interop.Excel
                     n += 1
                     Dim xs = book.Worksheets.Add("Sheet" & n)
                     For Each cell In ws.Cells.Values
-                        xs.Cell(cell.Key.Item1, cell.Key.Item2).Value = cell.Value
+                        Dim x = xs.Cell(cell.Key.Item1, cell.Key.Item2)
+                        x.Value = cell.Value
+                        ' A date shows as a date, as the Excel program shows one (the Vietnamese short date).
+                        If TypeOf cell.Value Is Date Then x.Style.NumberFormat.Format = "dd/mm/yyyy"
                     Next
                 Next
                 book.SaveAs(Filename)
