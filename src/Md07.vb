@@ -155,21 +155,22 @@ Module Md07
         Dim isLoad As Boolean = False
         Dim i, j As Integer
         ' Forms are matched by Name, not by instance. A second instance of a form with the same
-        ' Name counts as already open and is not shown.
+        ' Name counts as already open and is not shown; the open one is activated.
         arr_f = Application.OpenForms
         For i = 0 To arr_f.Count - 1
             If (frm.Name = arr_f.Item(i).Name) Then
                 isLoad = True
-                For j = 1 To TotalForm
-                    If (frm.Name = myForm(j).Name) Then
+                For j = 1 To TotalForm - 1
+                    If (myForm(j) Is arr_f.Item(i)) Then
                         myForm(j).Activate()
-                        Exit Function
+                        Return isLoad
                     End If
                 Next
-                Exit Function
+                Return isLoad
             End If
         Next
-        TotalForm = arr_f.Count
+        ' Each shown form keeps its own slot; the array grows past its 50 slots when needed.
+        If TotalForm > UBound(myForm) Then ReDim Preserve myForm(TotalForm)
         frm.Show()
         myForm(TotalForm) = frm
         TotalForm += 1

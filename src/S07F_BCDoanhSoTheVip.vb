@@ -121,7 +121,7 @@ Public Class S07F_BCDoanhSoTheVip
                 g.StartEditing(1, 1)
             End If
         Catch ex As Exception
-
+            MessageBox.Show("Lỗi: " + vbCrLf + ex.Message, "Thong Bao", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -134,6 +134,8 @@ Public Class S07F_BCDoanhSoTheVip
 
             dtFind = Md07.obj.ExecCommand_ReturnTable(Md07.obj.Get_NewCommand)
         Catch ex As Exception
+            ' A failed search shows no rows rather than the previous ones with a second total.
+            dtFind = New DataTable
             MessageBox.Show("Không lấy được định dạng lưới." + vbCrLf + ex.Message, "Thong Bao", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 

@@ -188,7 +188,7 @@ Public Class S07F_BCDoanhSoTheVipChiTiet
             g.Redraw = True
             If dtFind.Rows.Count > 0 Then g.StartEditing(1, 1)
         Catch ex As Exception
-
+            MessageBox.Show("Lỗi: " + vbCrLf + ex.Message, "Thong Bao", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Private Sub GetList(Optional ByVal Type As Integer = 0)
@@ -198,6 +198,8 @@ Public Class S07F_BCDoanhSoTheVipChiTiet
             Md07.obj.Add_MyParametersCommand("@lang", SqlDbType.NVarChar, Md07.lg)
             dtFind = Md07.obj.ExecCommand_ReturnTable(Md07.obj.Get_NewCommand)
         Catch ex As Exception
+            ' A failed search shows no rows rather than the previous ones with a second total.
+            dtFind = New DataTable
             MessageBox.Show("Không lấy được định dạng lưới." + vbCrLf + ex.Message, "Thong Bao", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub

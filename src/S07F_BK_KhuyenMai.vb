@@ -158,9 +158,10 @@ Public Class S07F_BK_KhuyenMai
             obj.Add_MyParametersCommand("@CKHangTangHang", SqlDbType.Bit, IIf(strCKHangTangHang = True, 1, 0))
             obj.Add_MyParametersCommand("@KetThuc", SqlDbType.Bit, IIf(strKetThuc = True, 1, 0))
             obj.Add_MyParametersCommand("@lang", SqlDbType.NVarChar, lg)
-            ' If the query fails, dtFind keeps the table it held before.
+            ' If the query fails, the list is emptied rather than left with the previous search.
             dtFind = obj.ExecCommand_ReturnTable(obj.Get_NewCommand)
         Catch ex As Exception
+            dtFind = New DataTable
             MessageBox.Show("Không lấy được định dạng lưới." & vbCrLf & ex.Message, "Thong Bao", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
@@ -219,7 +220,9 @@ Public Class S07F_BK_KhuyenMai
             FormatGrid()
             g.Redraw = True
         Catch ex As Exception
-
+            ' The grid draws again, and the filter's error is shown once a search has filled the list.
+            g.Redraw = True
+            If Not dtFind Is Nothing Then MessageBox.Show("Lỗi: " & vbCrLf & ex.Message, "Thong Bao", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

@@ -241,7 +241,9 @@ Public Class S07F_BK_TheVip
             FormatGrid()
             g.Redraw = True
         Catch ex As Exception
-
+            ' The grid draws again, and the filter's error is shown once a search has filled the list.
+            g.Redraw = True
+            If Not dtFind Is Nothing Then MessageBox.Show("Lỗi: " & vbCrLf & ex.Message, "Thong Bao", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -279,6 +281,7 @@ Public Class S07F_BK_TheVip
             g1.Redraw = True
             Cursor = Cursors.Default
         Catch ex As Exception
+            g1.Redraw = True
             Cursor = Cursors.Default
             MessageBox.Show("Lỗi: " & vbCrLf & ex.Message, "Thong Bao", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
@@ -286,7 +289,7 @@ Public Class S07F_BK_TheVip
     End Sub
     ''' <summary>
     ''' Also fires when only the column changes, so the detail grid is reloaded for the same card;
-    ''' errors here are silent, unlike g_Click.
+    ''' errors here are silent, unlike g_Click, and the detail grid draws again.
     ''' </summary>
     Private Sub g_RowColChange(ByVal sender As Object, ByVal e As System.EventArgs) Handles g.RowColChange
         Try
@@ -308,6 +311,7 @@ Public Class S07F_BK_TheVip
             g1.Redraw = True
             Cursor = Cursors.Default
         Catch ex As Exception
+            g1.Redraw = True
             Cursor = Cursors.Default
         End Try
     End Sub

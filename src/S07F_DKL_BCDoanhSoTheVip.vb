@@ -74,7 +74,8 @@ Public Class S07F_DKL_BCDoanhSoTheVip
             Md07.sec.aaSet_Control(Me, Md07.lg)
         Catch ex As Exception
             MessageBox.Show("Lỗi:" & ex.Message, "Thong Bao", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            Me.Close()
+            ' Closed the way Bỏ qua closes it, so the caller gets a cancel, not a search.
+            btnBoQua_Click(Nothing, Nothing)
         End Try
     End Sub
 End Class

@@ -82,8 +82,8 @@ ByVal strLang As String)
             sec.aaSet_Control(Me, lg)
         Catch ex As Exception
             MessageBox.Show("Lỗi:" & ex.Message, "Thong Bao", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            ' Closing here still raises aaEventFinding, with find at its constructor value.
-            Me.Close()
+            ' Closed the way Bỏ qua closes it, so the caller gets a cancel, not a search.
+            btnBoQua_Click(Nothing, Nothing)
         End Try
     End Sub
 

@@ -96,8 +96,8 @@ Public Class S07F_DKL_KhuyenMai
 
         Catch ex As Exception
             MessageBox.Show("Lỗi:" & ex.Message, "Thong Bao", MessageBoxButtons.OK, MessageBoxIcon.Stop)
-            ' Closing here still raises aaEventFinding with the current find value.
-            Me.Close()
+            ' Closed the way Bỏ qua closes it, so the caller gets a cancel, not a search.
+            btnBoQua_Click(Nothing, Nothing)
         End Try
     End Sub
 

@@ -81,9 +81,9 @@ Public Class S07F_DKL_TheVip
             LoadData()
             Md07.sec.aaSet_Control(Me, Md07.lg)
         Catch ex As Exception
-            ' Me.Close still raises aaEventFinding, passing whatever find holds.
             MessageBox.Show("Lỗi:" + ex.Message, "Thong Bao", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            Me.Close()
+            ' Closed the way Bỏ qua closes it, so the caller gets a cancel, not a search.
+            btnBoQua_Click(Nothing, Nothing)
             Exit Sub
         End Try
     End Sub

@@ -44,8 +44,9 @@ Public Class S07F_KhaiBaoMucChietKhau
             sec.aaSet_Control(Me, lg)
             sec.aaSetPermission(Me)
         Catch ex As Exception
-            ' GetData has already shown why loading failed. The form closes rather than showing an
-            ' empty grid.
+            ' GetData has already shown why loading failed when it left dtMaLoaiThe empty; other
+            ' failures are shown here. The form closes rather than showing an empty grid.
+            If Not dtMaLoaiThe Is Nothing Then MsgBox("Lỗi:" & vbCrLf & ex.Message, MsgBoxStyle.OkOnly, "Thông Báo")
             Me.Close()
         End Try
 
@@ -87,7 +88,7 @@ Public Class S07F_KhaiBaoMucChietKhau
                 g.Rows.Remove(g.Row)
             End If
         Catch ex As Exception
-
+            MsgBox("Lỗi:" & vbCrLf & ex.Message, MsgBoxStyle.OkOnly, "Thông Báo")
         End Try
     End Sub
 #End Region
@@ -190,7 +191,7 @@ Public Class S07F_KhaiBaoMucChietKhau
         Try
             ' If the typed code is not a known card type, the code and name are cleared and the
             ' user goes back to editing.
-            If dtMaLoaiThe.Select("Code='" & g.Editor.Text & "'").Length = 0 Then
+            If dtMaLoaiThe.Select("Code='" & Replace(g.Editor.Text, "'", "''") & "'").Length = 0 Then
                 g.Editor.Text = ""
                 g.Item(g.Row, "TenLoaiThe") = ""
                 g.StartEditing(g.Row, g.Cols("MaLoaiThe").Index - 1)

@@ -71,7 +71,7 @@ Public Class S07F_KhuyenMaiHangTangHang
         InitializeComponent()
         Md07.obj = objData
         Md07.sec = objSec
-        Md07.objDanhMuc = New S00_DanhMuc.S00C_DanhMuc(Md07.obj, Md07.lg)
+        Md07.objDanhMuc = New S00_DanhMuc.S00C_DanhMuc(Md07.obj, strLang)
         Md07.lg = strLang
         Md07.strUser = User
         Me.mode = CStatus_Form.Status_Form.AddNew_Mode
@@ -93,7 +93,7 @@ Public Class S07F_KhuyenMaiHangTangHang
         Me.strID1 = ID1
         Md07.obj = objData
         Md07.sec = objSec
-        Md07.objDanhMuc = New S00_DanhMuc.S00C_DanhMuc(Md07.obj, Md07.lg)
+        Md07.objDanhMuc = New S00_DanhMuc.S00C_DanhMuc(Md07.obj, strLang)
         Md07.lg = strLang
         Md07.strUser = User
         ' Opening with an ID starts read-only; F2 switches to editing.
@@ -400,9 +400,8 @@ Public Class S07F_KhuyenMaiHangTangHang
                 i = 2
             End If
         End If
-        ' At least one line is required. Deleted rows still count here because Rows.Count includes
-        ' them.
-        If Me.dtItem.Rows.Count = 0 Then
+        ' At least one line is required. Select leaves out the rows the user deleted.
+        If Me.dtItem.Select().Length = 0 Then
             stRReturnl = stRReturnl & "Lưới dữ liệu không có chi tiết." + vbCrLf
         End If
 

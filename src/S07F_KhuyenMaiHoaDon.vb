@@ -51,7 +51,7 @@ Public Class S07F_KhuyenMaiHoaDon
         InitializeComponent()
         obj = objData
         sec = objSec
-        objDanhMuc = New S00_DanhMuc.S00C_DanhMuc(obj, lg)
+        objDanhMuc = New S00_DanhMuc.S00C_DanhMuc(obj, strLang)
         lg = strLang
         strUser = User
         mode = CStatus_Form.Status_Form.NewMode
@@ -68,7 +68,7 @@ Public Class S07F_KhuyenMaiHoaDon
         strID1 = ID1
         obj = objData
         sec = objSec
-        objDanhMuc = New S00_DanhMuc.S00C_DanhMuc(obj, lg)
+        objDanhMuc = New S00_DanhMuc.S00C_DanhMuc(obj, strLang)
         lg = strLang
         strUser = User
         mode = CStatus_Form.Status_Form.ViewMode
@@ -281,7 +281,7 @@ Public Class S07F_KhuyenMaiHoaDon
         'name
         If txtTenKM_V.aaText = "" Then msg = msg & "Chưa nhập tên khuyến mãi." & vbCrLf : If iResult = 0 Then iResult = 2
         'grid
-        If dtItem.Rows.Count = 0 Then msg = msg & "Lưới dữ liệu không có chi tiết." & vbCrLf
+        If dtItem.Select().Length = 0 Then msg = msg & "Lưới dữ liệu không có chi tiết." & vbCrLf
         'checkfocus
         Select Case iResult
             Case 1

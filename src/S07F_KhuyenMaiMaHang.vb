@@ -41,7 +41,7 @@ Public Class S07F_KhuyenMaiMaHang
         InitializeComponent()
         Md07.obj = objData
         Md07.sec = objSec
-        Md07.objDanhMuc = New S00_DanhMuc.S00C_DanhMuc(Md07.obj, Md07.lg)
+        Md07.objDanhMuc = New S00_DanhMuc.S00C_DanhMuc(Md07.obj, strLang)
         Md07.lg = strLang
         Md07.strUser = User
 
@@ -68,7 +68,7 @@ Public Class S07F_KhuyenMaiMaHang
         strID1 = ID1
         Md07.obj = objData
         Md07.sec = objSec
-        Md07.objDanhMuc = New S00_DanhMuc.S00C_DanhMuc(Md07.obj, Md07.lg)
+        Md07.objDanhMuc = New S00_DanhMuc.S00C_DanhMuc(Md07.obj, strLang)
         Md07.lg = strLang
         Md07.strUser = User
         mode = CStatus_Form.Status_Form.ReadOnly
@@ -166,7 +166,7 @@ Public Class S07F_KhuyenMaiMaHang
     ''' <summary>
     ''' Adds every item of the chosen group that is not already in dtItem, with quantity 1 and the
     ''' %CK and Tiền CK values from the textboxes. STCK is True when the amount is non-zero. A
-    ''' failure stops the loop without a message, and rows already added stay.
+    ''' failure stops the loop with its message, and rows already added stay.
     ''' </summary>
     Private Sub btnChonNhanh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnChonNhanh.Click
         Try
@@ -191,7 +191,7 @@ Public Class S07F_KhuyenMaiMaHang
                 End If
             Next
         Catch ex As Exception
-
+            MessageBox.Show("Lỗi:" & vbCrLf & ex.Message, "Thong Bao", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -334,7 +334,7 @@ Public Class S07F_KhuyenMaiMaHang
 
         '-----------------------ktra dữ liệu chi tiết-----------------------------
         '-----------------------ktra dữ liệu chi tiết-----------------------------
-        If dtItem.Rows.Count = 0 Then strMsg &= "Lưới dữ liệu không có chi tiết." & vbCrLf
+        If dtItem.Select().Length = 0 Then strMsg &= "Lưới dữ liệu không có chi tiết." & vbCrLf
 
         '----------------------------------------------------------------------
         Select Case Record
@@ -545,7 +545,7 @@ Public Class S07F_KhuyenMaiMaHang
     ''' </summary>
     Private Sub sf_aaFormClose() Handles sf.aaFormClose
         Try
-            If dtHangHoa.Select("Code='" & g.Editor.Text & "'").Length = 0 Then
+            If dtHangHoa.Select("Code='" & Replace(g.Editor.Text, "'", "''") & "'").Length = 0 Then
                 g.Editor.Text = ""
                 g(g.Row, "TenHang") = ""
                 g(g.Row, "DVT") = ""

@@ -85,6 +85,7 @@ Public Class S07F_LoaiTheVip
                 g.Rows.Remove(g.Row)
             End If
         Catch ex As Exception
+            MsgBox("Lỗi:" & vbCrLf & ex.Message, MsgBoxStyle.OkOnly, "Thông Báo")
         End Try
     End Sub
 #Region "Các hàm"

@@ -428,7 +428,8 @@ Public Class S07F_TheVip
             ' The total is default points plus accumulated points, matched against bands where
             ' TuGiaTri <= total < DenGiaTri. For example, with bands 100–200 and 200–500, a total
             ' of 200 falls in the second band because the upper bound is exclusive.
-            foundRows = dtMucChietKhau.Select(CDbl(txtSoDiemMacDinh.aaText) + CDbl(txtDiemTichLuy.aaText) & " >= TuGiaTri and " & CDbl(txtSoDiemMacDinh.aaText) + CDbl(txtDiemTichLuy.aaText) & " < DenGiaTri")
+            ' Str writes the total with a "." whatever the culture, as the filter expression reads it.
+            foundRows = dtMucChietKhau.Select(Str(CDbl(txtSoDiemMacDinh.aaText) + CDbl(txtDiemTichLuy.aaText)) & " >= TuGiaTri and " & Str(CDbl(txtSoDiemMacDinh.aaText) + CDbl(txtDiemTichLuy.aaText)) & " < DenGiaTri")
             ' Only a single matching band is used. No match, or overlapping bands, gives a
             ' discount of 0.
             If foundRows.Length = 1 Then

@@ -54,6 +54,10 @@ Public Class DanhSachTests
                    Assert.Equal({"MH01"}, Col(f.g, "ID2"))
                    f.txtID2.aaText = "" : f.txtTenKM.aaText = "Tặng" : Raise(f.txtTenKM, "OnValidated")
                    Assert.Equal({"TH01"}, Col(f.g, "ID2"))
+                   ' A name the filter cannot read is reported, and the grid draws again.
+                   f.txtTenKM.aaText = "Giảm 10% Tết" : Raise(f.txtTenKM, "OnValidated")
+                   Assert.True(f.g.Redraw)
+                   Assert.Single(Ui.Messages)
                    f.txtTenKM.aaText = "" : Raise(f.txtTenKM, "OnValidated")
 
                    f.g.Row = 1 : Ui.Press(f, Keys.F2)
@@ -63,6 +67,14 @@ Public Class DanhSachTests
                    Db.Exec("INSERT INTO S00T_Counter (MaCT, TienTo, SoHienTai, DoDai) VALUES ('KMTangHang', 'TH', 4, 3)")
                    f.g.Row = 3 : Ui.Press(f, Keys.F3)
                    Assert.Equal("TH005", OpenOne(Of S07F_KhuyenMaiHangTangHang)().txtID2.aaText)
+
+                   ' After one editor closes and another opens, an editor already open is brought forward, not opened again.
+                   OpenOne(Of S07F_KhuyenMaiHoaDon)().Close() : Ui.Pump()
+                   f.g.Row = 1 : Ui.Press(f, Keys.F3)
+                   f.g.Row = 3 : Ui.Press(f, Keys.F2)
+                   Assert.Single(Ui.Messages)
+                   Assert.Equal("TH005", OpenOne(Of S07F_KhuyenMaiHangTangHang)().txtID2.aaText)
+                   Assert.True(Md07.CheckFormIsLoad(New Form With {.Name = f.Name}))
 
                    ' F6: the criteria again (not modal); Nhận refills the list.
                    CriteriaKM(#1/1/2026#, #12/31/2026#, hangHoa:=False, tangHang:=False)
