@@ -239,9 +239,8 @@ Public Class S07F_KhuyenMaiHangTangHang
             Me.g.StartEditing(g.Rows.Fixed, g.Cols.Fixed, Chr(0))
         End If
     End Sub
-#Region "1.Function"
+#Region "Function"
     ''' <summary>
-    ''' 2.SetupTool
     ''' Kích hoạt control
     ''' </summary>
     Private Sub Setupform(ByVal Type As Integer)
@@ -261,7 +260,7 @@ Public Class S07F_KhuyenMaiHangTangHang
     End Sub
 
     ''' <summary>
-    ''' 3-4.LoadOneItem:get and update
+    ''' LoadOneItem: get and update
     ''' </summary>
     ''' <param name="ID1">
     ''' 	item identify
@@ -279,7 +278,6 @@ Public Class S07F_KhuyenMaiHangTangHang
     End Sub
 
     ''' <summary>
-    ''' 5.GetDataControl
     ''' 	get Data from control
     ''' </summary>
     Private Sub GetDataControl()
@@ -290,7 +288,6 @@ Public Class S07F_KhuyenMaiHangTangHang
     End Sub
 
     ''' <summary>
-    ''' 6-8.SetDataControl
     ''' 	put Data to Control
     ''' </summary>
     Private Sub SetDataControl()
@@ -300,9 +297,6 @@ Public Class S07F_KhuyenMaiHangTangHang
         sys_Utility.sys_Utility.SetDataToControl(drInfo, Me)
     End Sub
 
-    ''' <summary>
-    ''' 7.SetEnableControl
-    ''' </summary>
     ''' <param name="IsEnable"> Enable or Disable Control</param>
     Private Sub SetEnableControl(ByVal IsEnable As Boolean)
         sys_Utility.sys_Utility.Enable_Control(IsEnable, Me)
@@ -312,7 +306,7 @@ Public Class S07F_KhuyenMaiHangTangHang
         g.AllowAddNew = False
     End Sub
 
-#Region "8.RefreshDataControl -Làm rỗng control trước khi thực hiện thêm mới"
+#Region "RefreshDataControl -Làm rỗng control trước khi thực hiện thêm mới"
 
     Private Sub RefreshDataControl()
         Me.txtTenKM_V.aaText = ""
@@ -322,7 +316,7 @@ Public Class S07F_KhuyenMaiHangTangHang
     End Sub
 #End Region
 
-#Region " 9.EnableButton "
+#Region " EnableButton "
 
     ''' <summary>
     ''' EnableButton
@@ -370,10 +364,7 @@ Public Class S07F_KhuyenMaiHangTangHang
 
     End Sub
 
-#Region "11.CheckDataBeforeSave"
-    ''' <summary>
-    ''' 11.CheckDataBeforeSave
-    ''' </summary>
+#Region "CheckDataBeforeSave"
     Private Function CheckDataBeforeSave() As String
         ' i records the first failing field for focus: 1 is the code and 2 is the name. An empty
         ' grid adds a message but moves no focus. An empty result means the data may be saved.
@@ -656,7 +647,7 @@ Public Class S07F_KhuyenMaiHangTangHang
     End Sub
 
     ''' <summary>
-    ''' Sủa
+    ''' Sửa
     ''' </summary>
     Private Sub EditMode()
         Try
