@@ -369,10 +369,10 @@ Public Class S07F_KhuyenMaiHangTangHang
         ' i records the first failing field for focus: 1 is the code and 2 is the name. An empty
         ' grid adds a message but moves no focus. An empty result means the data may be saved.
         Dim i As Integer
-        Dim stRReturnl As String = ""
+        Dim strMsg As String = ""
         i = 0
         If Me.txtID2.aaText = "" Then
-            stRReturnl = stRReturnl & "Chưa nhập mã khuyến mãi." + vbCrLf
+            strMsg = strMsg & "Chưa nhập mã khuyến mãi." + vbCrLf
             If i = 0 Then
                 i = 1
             End If
@@ -380,20 +380,20 @@ Public Class S07F_KhuyenMaiHangTangHang
         Dim strResult As String = ""
         ' Runs even when the code is empty, so an empty code can produce two messages.
         If Not sys_Utility.sys_Utility.KiemTraQuyTacNhapMaChuongTrinh(Me.txtID2.aaText, strResult) Then
-            stRReturnl = stRReturnl & "Mã khuyến mãi " & strResult + vbCrLf
+            strMsg = strMsg & "Mã khuyến mãi " & strResult + vbCrLf
             If i = 0 Then
                 i = 1
             End If
         End If
         If Me.txtTenKM_V.aaText = "" Then
-            stRReturnl = stRReturnl & "Chưa nhập tên khuyến mãi." + vbCrLf
+            strMsg = strMsg & "Chưa nhập tên khuyến mãi." + vbCrLf
             If i = 0 Then
                 i = 2
             End If
         End If
         ' At least one line is required. Select leaves out the rows the user deleted.
         If Me.dtItem.Select().Length = 0 Then
-            stRReturnl = stRReturnl & "Lưới dữ liệu không có chi tiết." + vbCrLf
+            strMsg = strMsg & "Lưới dữ liệu không có chi tiết." + vbCrLf
         End If
 
         Select Case i
@@ -402,7 +402,7 @@ Public Class S07F_KhuyenMaiHangTangHang
             Case 2
                 Me.txtTenKM_V.Focus()
         End Select
-        Return stRReturnl
+        Return strMsg
     End Function
 #End Region
 
@@ -430,7 +430,6 @@ Public Class S07F_KhuyenMaiHangTangHang
 
     Private Sub Save()
         Dim i, j As Integer
-        Dim ex As Exception
         Dim dr As DataRow
         Try
             j = 3
@@ -467,8 +466,7 @@ Public Class S07F_KhuyenMaiHangTangHang
                     End If
                     Md07.obj.CommitTransaction()
                     Exit For
-                Catch ex1 As Exception
-                    ex = ex1
+                Catch ex As Exception
                     Md07.obj.RollBackTransaction()
                     If Me.mode = CStatus_Form.Status_Form.AddNew_Mode Then
                         ' SetAdded only works on Unchanged rows. AcceptChanges first makes every
@@ -492,8 +490,8 @@ Public Class S07F_KhuyenMaiHangTangHang
                     End If
                 End Try
             Next
-        Catch ex2 As Exception
-            Throw ex2
+        Catch ex As Exception
+            Throw ex
         End Try
     End Sub
 
