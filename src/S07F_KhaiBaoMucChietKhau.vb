@@ -204,8 +204,8 @@ Public Class S07F_KhaiBaoMucChietKhau
         Try
             ' This blocks a card type that is already in the list. Select skips deleted rows, so a
             ' type removed with F5 can be picked again before saving.
-            Dim strGia() As DataRow = dtInfo.Select("MaLoaiThe='" & dr("Code") & "'")
-            If strGia.Length = 0 Then
+            Dim foundRows() As DataRow = dtInfo.Select("MaLoaiThe='" & dr("Code") & "'")
+            If foundRows.Length = 0 Then
                 g.Editor.Text = dr("Code")
                 g.Item(g.Row, "TenLoaiThe") = dr("Name")
                 ' After a valid pick, the user goes on toward the ChietKhau column.

@@ -561,8 +561,8 @@ Public Class S07F_KhuyenMaiMaHang
     ''' </summary>
     Private Sub sf_aaItemSelected(ByVal dr As System.Data.DataRow, ByVal Multi As Boolean) Handles sf.aaItemSelected
         Try
-            Dim dtrNV As DataRow() = dtItem.Select("MaHang='" & dr.Item("Code") & "'")
-            If dtrNV.Length = 0 Then
+            Dim foundRows As DataRow() = dtItem.Select("MaHang='" & dr.Item("Code") & "'")
+            If foundRows.Length = 0 Then
                 g.Editor.Text = dr.Item("Code")
                 g(g.Row, "TenHang") = dr.Item("Name")
                 g(g.Row, "DVT") = dr.Item("DVT")
