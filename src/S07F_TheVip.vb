@@ -51,14 +51,14 @@ Public Class S07F_TheVip
     ''' This constructor opens an existing card by code in view mode. The other constructors start
     ''' in add mode.
     ''' </summary>
-    Public Sub New(ByVal MaKH As String,
+    Public Sub New(ByVal MaThe As String,
                    ByVal objData As sys_ConData.sys_ConData,
                    ByVal objSec As sg_Sercurity.sg_Sercurity,
                    ByVal strLang As String,
                    ByVal User As String)
         MyBase.New()
         InitializeComponent()
-        strMaThe = MaKH
+        strMaThe = MaThe
         sec = objSec
         o = objData
         lg = strLang
@@ -121,9 +121,9 @@ Public Class S07F_TheVip
 
     Private Sub btnF4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnF4.Click
         Try
-            Dim Str As String = CheckDataBeforeSave()
-            If Str <> "" Then
-                MsgBox(Str, MsgBoxStyle.OkOnly, "Thong Bao")
+            Dim msg As String = CheckDataBeforeSave()
+            If msg <> "" Then
+                MsgBox(msg, MsgBoxStyle.OkOnly, "Thong Bao")
                 Exit Sub
             End If
             GetDataControl()
@@ -162,7 +162,7 @@ Public Class S07F_TheVip
 
     Private Sub LoadData(Optional ByVal Type As Integer = 0)
         Try
-            Dim Objb As New CKhuyenMai(o)
+            Dim cKM As New CKhuyenMai(o)
             'Type = 0: Load du lieu control, load du lieu bang
             'Type = 1: Load du lieu bang
             If Type = 0 Then
