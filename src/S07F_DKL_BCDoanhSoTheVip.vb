@@ -61,8 +61,8 @@ Public Class S07F_DKL_BCDoanhSoTheVip
     End Sub
     Private Sub LoadData()
         Try
-            Dim cls As CKhuyenMai = New CKhuyenMai(Md07.obj)
-            cboTheVip.aaDataSource = cls.GetCodeName_TheVip(0)
+            Dim cKM As CKhuyenMai = New CKhuyenMai(Md07.obj)
+            cboTheVip.aaDataSource = cKM.GetCodeName_TheVip(0)
         Catch ex As Exception
             Throw ex
         End Try

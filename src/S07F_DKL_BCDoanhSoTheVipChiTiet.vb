@@ -19,7 +19,7 @@ Public Class S07F_DKL_BCDoanhSoTheVipChiTiet
         If find = 0 Then find = 1
         Me.Close()
     End Sub
-    Private Sub S07F_DKL_BCDoanhSoTheVip_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub S07F_DKL_BCDoanhSoTheVipChiTiet_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Me.Cursor = Cursors.WaitCursor
         ' Raised on every close path, so the caller always gets the card code together with find:
         ' 0 after confirming, otherwise the cancel value.
@@ -70,13 +70,13 @@ ByVal strLang As String)
     End Sub
     Private Sub LoadData()
         Try
-            Dim mObj As New CKhuyenMai(obj)
-            cboTheVip.aaDataSource = mObj.GetCodeName_TheVip(0)
+            Dim cKM As New CKhuyenMai(obj)
+            cboTheVip.aaDataSource = cKM.GetCodeName_TheVip(0)
         Catch ex As Exception
             Throw ex
         End Try
     End Sub
-    Private Sub S07F_DKL_BCDoanhSoTheVip_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub S07F_DKL_BCDoanhSoTheVipChiTiet_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Try
             LoadData()
             sec.aaSet_Control(Me, lg)

@@ -46,11 +46,11 @@ Public Class S07F_DKL_TheVip
     End Sub
     Private Sub LoadData()
         Try
-            Dim Bll As New CKhuyenMai(Md07.obj)
+            Dim cKM As New CKhuyenMai(Md07.obj)
             ' Từ ngày keeps its designer value of 1 Jan 1900, so the default range runs from then
             ' to now.
             dtpDenNgay.aaValue = Now
-            cboLoaiThe.aaDataSource = Bll.GetCodeName_LoaiTheVip()
+            cboLoaiThe.aaDataSource = cKM.GetCodeName_LoaiTheVip()
         Catch ex As Exception
             Throw ex
         End Try
