@@ -4,7 +4,7 @@ Public Class S07F_BK_KhuyenMai
     Inherits sys_InheritsForm.Template_4
 #Region "menh de khai bao module"
     Private WithEvents aaEventFinding As S07F_DKL_KhuyenMai
-    Dim strSoPhieu As String, strMaKM As String, strTenKM As String, strCKHoaDon As Boolean, strCKHangHoa As Boolean, strCKHangTangHang As Boolean, strKetThuc As Boolean, dTuNgay As Date, dDenNgay As Date, dtFind As DataTable, dtExcel As DataTable, dtCompany As DataTable, fClose As Boolean = False
+    Dim strSoPhieu As String, strMaKM As String, strTenKM As String, bCKHoaDon As Boolean, bCKHangHoa As Boolean, bCKHangTangHang As Boolean, bKetThuc As Boolean, dTuNgay As Date, dDenNgay As Date, dtFind As DataTable, dtExcel As DataTable, dtCompany As DataTable, fClose As Boolean = False
 #End Region
 
 #Region "Menh de tao form va Load form"
@@ -122,7 +122,7 @@ Public Class S07F_BK_KhuyenMai
             End If
             If bFind = 0 Then
                 fClose = False
-                strMaKM = MaKM : strTenKM = TenKM : strCKHoaDon = CKHoaDon : strCKHangHoa = CKHangHoa : strCKHangTangHang = CKHangTangHang : strKetThuc = KetThuc : dTuNgay = TuNgay : dDenNgay = DenNgay
+                strMaKM = MaKM : strTenKM = TenKM : bCKHoaDon = CKHoaDon : bCKHangHoa = CKHangHoa : bCKHangTangHang = CKHangTangHang : bKetThuc = KetThuc : dTuNgay = TuNgay : dDenNgay = DenNgay
                 GetList()
                 g.Redraw = False
                 g.DataSource = dtFind
@@ -153,10 +153,10 @@ Public Class S07F_BK_KhuyenMai
             obj.Add_MyParametersCommand("@DenNgay", SqlDbType.NVarChar, DateForSQL(dDenNgay))
             obj.Add_MyParametersCommand("@MaKM", SqlDbType.NVarChar, strMaKM)
             obj.Add_MyParametersCommand("@TenKM", SqlDbType.NVarChar, strTenKM)
-            obj.Add_MyParametersCommand("@CKHoaDon", SqlDbType.Bit, IIf(strCKHoaDon = True, 1, 0))
-            obj.Add_MyParametersCommand("@CKHangHoa", SqlDbType.Bit, IIf(strCKHangHoa = True, 1, 0))
-            obj.Add_MyParametersCommand("@CKHangTangHang", SqlDbType.Bit, IIf(strCKHangTangHang = True, 1, 0))
-            obj.Add_MyParametersCommand("@KetThuc", SqlDbType.Bit, IIf(strKetThuc = True, 1, 0))
+            obj.Add_MyParametersCommand("@CKHoaDon", SqlDbType.Bit, IIf(bCKHoaDon = True, 1, 0))
+            obj.Add_MyParametersCommand("@CKHangHoa", SqlDbType.Bit, IIf(bCKHangHoa = True, 1, 0))
+            obj.Add_MyParametersCommand("@CKHangTangHang", SqlDbType.Bit, IIf(bCKHangTangHang = True, 1, 0))
+            obj.Add_MyParametersCommand("@KetThuc", SqlDbType.Bit, IIf(bKetThuc = True, 1, 0))
             obj.Add_MyParametersCommand("@lang", SqlDbType.NVarChar, lg)
             ' If the query fails, the list is emptied rather than left with the previous search.
             dtFind = obj.ExecCommand_ReturnTable(obj.Get_NewCommand)
@@ -211,7 +211,7 @@ Public Class S07F_BK_KhuyenMai
         End Try
     End Sub
 
-    Private Sub txtMaPhieu_aaTextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTenKM.Validated, txtID2.Validated
+    Private Sub txtTenKM_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTenKM.Validated, txtID2.Validated
         Try
             g.Redraw = False
             ' Quotes are doubled because the text goes inside a RowFilter string literal. An empty

@@ -231,7 +231,7 @@ Public Class S07F_BK_TheVip
     ''' <summary>
     ''' Runs on Validated, so the filter applies when focus leaves the box, not on each keystroke.
     ''' </summary>
-    Private Sub txtMaPhieu_aaTextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTenKM.Validated
+    Private Sub txtTenKM_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTenKM.Validated
         Try
             g.Redraw = False
             ' Doubling single quotes keeps a name such as O'Neil from breaking the RowFilter
