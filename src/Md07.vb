@@ -16,7 +16,7 @@ Module Md07
     Public obj As sys_ConData.sys_ConData
     Public objDanhMuc As S00C_DanhMuc
     Public fCT As sys_cCounter
-    Public tmp As sys_ExportExcel.sys_ExportExcel
+    Public objExportExcel As sys_ExportExcel.sys_ExportExcel
     Public wBook As Excel.Workbook
     Public wSheets As Excel.Sheets
     Private arr_f As FormCollection
