@@ -179,8 +179,8 @@ Public Class S07F_BCDoanhSoTheVip
             If g(g.Row, "MaTheVip") = "" Then Exit Sub
 
             Dim frm As S07F_BCDoanhSoTheVipChiTiet
-            frm = New S07F_BCDoanhSoTheVipChiTiet(Md07.obj, Md07.sec, Md07.lg, Md07.strUser, CStr(g(g.Row, "MaTheVip")) _
-                                         , CStr(g(g.Row, "TenKH")), CStr(g(g.Row, "DiaChi")))
+            frm = New S07F_BCDoanhSoTheVipChiTiet(Md07.obj, Md07.sec, Md07.lg, Md07.strUser, g(g.Row, "MaTheVip") _
+                                         , g(g.Row, "TenKH"), g(g.Row, "DiaChi"))
             CheckFormIsLoad(frm)
         Catch ex As Exception
             MessageBox.Show("Lỗi: " + vbCrLf + ex.Message, "Thong Bao", MessageBoxButtons.OK, MessageBoxIcon.Error)

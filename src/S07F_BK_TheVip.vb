@@ -81,7 +81,7 @@ Public Class S07F_BK_TheVip
         Try
 
             If g.Item(g.Row, "MaThe") = "" Then Exit Sub
-            Dim frm As New S07F_TheVip(CType(g.Item(g.Row, "MaThe"), String), Md07.obj, _
+            Dim frm As New S07F_TheVip(g.Item(g.Row, "MaThe"), Md07.obj, _
                                                 Md07.sec, Md07.lg, Md07.strUser)
             Md07.CheckFormIsLoad(frm)
         Catch ex As Exception
@@ -220,7 +220,7 @@ Public Class S07F_BK_TheVip
             ' Row 0 is the header row.
             If g.Row <= 0 Then Exit Sub
             If g.Item(g.Row, "MaThe") = "" Then Exit Sub
-            Dim frm As New S07F_TheVip(CType(g.Item(g.Row, "MaThe"), String), Md07.obj, _
+            Dim frm As New S07F_TheVip(g.Item(g.Row, "MaThe"), Md07.obj, _
                                                 Md07.sec, Md07.lg, Md07.strUser)
             Md07.CheckFormIsLoad(frm)
         Catch ex As Exception
@@ -261,7 +261,7 @@ Public Class S07F_BK_TheVip
             ' on dtFindItem don't change it.
             dtFindItem.DefaultView.RowFilter = "MaThe = '" & g.Item(g.Row, "MaThe") & "'"
 
-            strID1 = CType(g.Item(g.Row, "MaThe"), String)
+            strID1 = g.Item(g.Row, "MaThe")
             Dim dt As DataTable = dtFindItem.DefaultView.ToTable
             g1.DataSource = dt
             Try
@@ -298,7 +298,7 @@ Public Class S07F_BK_TheVip
             Cursor = Cursors.WaitCursor
             g1.Redraw = False
             dtFindItem.DefaultView.RowFilter = "MaThe = '" & g.Item(g.Row, "MaThe") & "'"
-            strID1 = CType(g.Item(g.Row, "MaThe"), String)
+            strID1 = g.Item(g.Row, "MaThe")
             Dim dt As DataTable = dtFindItem.DefaultView.ToTable
             g1.DataSource = dt
             sys_Utility.sys_Utility.SetFormatGrid(g1, "S07F_BK_TheVip.g1", Md07.obj, Md07.lg)

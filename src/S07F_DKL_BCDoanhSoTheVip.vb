@@ -15,7 +15,7 @@ Public Class S07F_DKL_BCDoanhSoTheVip
         Me.Cursor = Cursors.WaitCursor
         ' Raised on every close path, including the error close in Load, so the caller always gets
         ' the current card code, name and flag.
-        RaiseEvent aaEventFinding(CStr(cboTheVip.aaValueCode), txtTenKH.aaText, find)
+        RaiseEvent aaEventFinding(cboTheVip.aaValueCode, txtTenKH.aaText, find)
         Me.Cursor = Cursors.Default
     End Sub
 

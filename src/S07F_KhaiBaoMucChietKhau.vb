@@ -72,7 +72,6 @@ Public Class S07F_KhaiBaoMucChietKhau
     Private Sub btnF4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnF4.Click
         Try
             Me.g.aaDeleteRowNull()
-            Dim strMsg As String = ""
             SaveData()
             MsgBox("Lưu thành công!", MsgBoxStyle.OkOnly, "Thông Báo")
         Catch ex As Exception

@@ -331,11 +331,11 @@ Public Class S07F_KhuyenMaiHoaDon
                     If mode = CStatus_Form.Status_Form.NewMode And sdCT = True Then
                         dtInfo.Rows(0)("ID1") = aaGetMaDVCS()
                         dtInfo.Rows(0)("ID2") = aaGetCongTo()
-                        txtID1.aaText = CStr(dtInfo.Rows(0)("ID1"))
-                        txtID2.aaText = CStr(dtInfo.Rows(0)("ID2"))
+                        txtID1.aaText = dtInfo.Rows(0)("ID1")
+                        txtID2.aaText = dtInfo.Rows(0)("ID2")
                     ElseIf mode = CStatus_Form.Status_Form.NewMode And sdCT = False Then
                         dtInfo.Rows(0)("ID1") = aaGetMaDVCS()
-                        txtID1.aaText = CStr(dtInfo.Rows(0)("ID1"))
+                        txtID1.aaText = dtInfo.Rows(0)("ID1")
                     End If
                     ' Must run after the codes above are set, because it copies ID1 and ID2 onto
                     ' every live detail row.
@@ -516,7 +516,7 @@ Public Class S07F_KhuyenMaiHoaDon
                     SetDataControl()
                     SetEnableControl(True)
                     EnableButton(False, True, True, False, True)
-                    If (txtID2.aaText) <> "" Then
+                    If txtID2.aaText <> "" Then
                         txtID2.Enabled = False
                         dtpNgayBatDau.Focus()
                     Else
@@ -526,7 +526,7 @@ Public Class S07F_KhuyenMaiHoaDon
                 End If
             End If
             txtTenKM_V.Focus()
-            cboMaNVLap.aaValueCode = (GetEmpID_byUser(obj, strUser, lg))
+            cboMaNVLap.aaValueCode = GetEmpID_byUser(obj, strUser, lg)
         Catch ex As Exception
             Throw ex
         End Try

@@ -696,7 +696,7 @@ Public Class S07F_KhuyenMaiMaHang
     ''' </summary>
     Private Sub S07F_KhuyenMaiMaHang_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If mode = CStatus_Form.Status_Form.Nothing Or mode = CStatus_Form.Status_Form.Edit Then
-            If MessageBox.Show(CStr(IIf(Md07.lg.ToLower = "v", Md07.MsgCloseV, Md07.MsgCloseE)), CStr(IIf(Md07.lg.ToLower = "v", Md07.MsgTitleV, Md07.MsgTitleE)), MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
+            If MessageBox.Show(IIf(Md07.lg.ToLower = "v", Md07.MsgCloseV, Md07.MsgCloseE), IIf(Md07.lg.ToLower = "v", Md07.MsgTitleV, Md07.MsgTitleE), MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
                 e.Cancel = True
             End If
         End If

@@ -150,9 +150,7 @@ Public Class S07F_TheVip
     End Sub
 
     Private Function GetCongTo() As String
-        Dim st As String
-        st = fCT.aaGetCounter("TheVip")
-        Return st
+        Return fCT.aaGetCounter("TheVip")
     End Function
 
     Private Sub TangCongTo()
@@ -399,7 +397,7 @@ Public Class S07F_TheVip
         ' The close prompt appears only while editing or adding. After a save the mode becomes
         ' aaSave, so the form closes without asking.
         If Mode = CStatus_Form.Status_Form.aaAdd Or Mode = CStatus_Form.Status_Form.aaModify Then
-            If MessageBox.Show((IIf(lg.ToLower = "v", Md07.MsgCloseV, Md07.MsgCloseE)), (IIf(lg.ToLower = "v", Md07.MsgTitleV, Md07.MsgTitleE)), MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
+            If MessageBox.Show(IIf(lg.ToLower = "v", Md07.MsgCloseV, Md07.MsgCloseE), IIf(lg.ToLower = "v", Md07.MsgTitleV, Md07.MsgTitleE), MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
                 e.Cancel = True
                 Exit Sub
             End If
