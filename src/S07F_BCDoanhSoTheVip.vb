@@ -118,7 +118,7 @@ Public Class S07F_BCDoanhSoTheVip
             FormatGrid()
             g.Redraw = True
             If dtFind.Rows.Count > 0 Then
-                g.StartEditing(1, 1)
+                g.StartEditing(g.Rows.Fixed, g.Cols.Fixed)
             End If
         Catch ex As Exception
             MessageBox.Show("Lỗi: " + vbCrLf + ex.Message, "Thong Bao", MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -186,7 +186,7 @@ Public Class S07F_BCDoanhSoTheVipChiTiet
             g.DataSource = dtFind
             FormatGrid()
             g.Redraw = True
-            If dtFind.Rows.Count > 0 Then g.StartEditing(1, 1)
+            If dtFind.Rows.Count > 0 Then g.StartEditing(g.Rows.Fixed, g.Cols.Fixed)
         Catch ex As Exception
             MessageBox.Show("Lỗi: " + vbCrLf + ex.Message, "Thong Bao", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

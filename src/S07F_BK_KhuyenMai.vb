@@ -130,7 +130,7 @@ Public Class S07F_BK_KhuyenMai
                 If dtFind.Rows.Count > 0 Then
                     ' Only when there are rows, because the first data row does not exist on an
                     ' empty table.
-                    g.StartEditing(g.Rows.Fixed, g.Cols.Fixed, ChrW(0))
+                    g.StartEditing(g.Rows.Fixed, g.Cols.Fixed, ControlChars.NullChar)
                 End If
                 g.Redraw = True
             End If

@@ -236,7 +236,7 @@ Public Class S07F_KhuyenMaiHangTangHang
     Private Sub txtGhiChu_aaKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtGhiChu.aaKeyDown
         If e.KeyCode = Keys.Enter Then
             ' Enter in the note field jumps into the first editable grid cell.
-            Me.g.StartEditing(g.Rows.Fixed, g.Cols.Fixed, Chr(0))
+            Me.g.StartEditing(g.Rows.Fixed, g.Cols.Fixed, ControlChars.NullChar)
         End If
     End Sub
 #Region "Function"

@@ -115,7 +115,7 @@ Public Class S07F_LoaiTheVip
     Private Sub FormatGrid()
         Try
             sys_Utility.sys_Utility.SetFormatGrid(g, "S07F_LoaiTheVip.g", o, lg)
-            For i As Integer = 1 To g.Cols.Count - 1
+            For i As Integer = g.Cols.Fixed To g.Cols.Count - 1
                 ' Columns narrower than 3 are hidden. A negative width keeps the column visible.
                 If (g.Cols(i).Width >= 0 And g.Cols(i).Width < 3) Then g.Cols(i).Visible = False
             Next
