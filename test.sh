@@ -8,7 +8,14 @@ dotnet build S07KhuyenMai.slnx -v q -nologo || exit 1
 runner=$(ls -d ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe)
 out=tests/bin/Debug/net48
 export MONO_WINFORMS_XIM_STYLE=disabled
-xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" "$out/S07KhuyenMai.Tests.dll" -parallel none -xml "$out/results.xml"
+# Mono's System.Drawing can crash in a font finalizer as the tests' AppDomain unloads, and its crash
+# reporter can then hang: each run has a time limit, and a run that writes no results is run again.
+for try in 1 2 3; do
+  rm -f "$out/results.xml"
+  timeout -k 10 900 xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" "$out/S07KhuyenMai.Tests.dll" -parallel none -xml "$out/results.xml"
+  grep -qs "</assemblies>" "$out/results.xml" && break
+  echo "test.sh: run $try wrote no results"
+done
 python3 - "$out/results.xml" <<'PY'
 import sys, xml.etree.ElementTree as ET
 try:
